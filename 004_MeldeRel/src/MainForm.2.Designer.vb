@@ -1,0 +1,55 @@
+Partial Class MainForm
+    Inherits KMain.KForms.KFormBaseNoCorners
+
+    Private WithEvents kMenuStrip1 As KMain.KControls.KMenuStrip
+    Private WithEvents fileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents exitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents deviceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents connectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents firmwareUpgradeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents displayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents aboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents kToolStrip1 As KMain.KControls.KToolStrip
+    Private WithEvents kToolStripButtonConnect As KMain.KControls.KToolStripButton
+    Friend WithEvents lblConnection As System.Windows.Forms.Label
+    Friend WithEvents NewProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenProjectToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveProjectToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveProjectAsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SetWorkingDirectoryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DriverManagerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImportDevicesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportDevicesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents WriteConfigurationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReadConfigurationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClearConfigurationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SavePreviewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LoadPreviewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DefaultLayoutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KToolStripButtonSave As KMain.KControls.KToolStripButton
+    Friend WithEvents KToolStripButtonNew As KMain.KControls.KToolStripButton
+    Friend WithEvents KToolStripButtonOpen As KMain.KControls.KToolStripButton
+    Private WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents KToolStripButtonSync As KMain.KControls.KToolStripButton
+    Private WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents KToolStripButtonDriverManager As KMain.KControls.KToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ProjectNavigatorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TriggersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActionListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActionEditorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FrontPanelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PortManagerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DockPanel1 As WeifenLuo.WinFormsUI.Docking.DockPanel
+    Friend WithEvents SaveLayoutOnExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OffToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KUpdateCtl As kUpload.KUpdateControlBasic
+    Friend WithEvents ExportConfigurationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

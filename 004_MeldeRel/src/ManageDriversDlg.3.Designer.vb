@@ -1,0 +1,66 @@
+Partial Class ManageDriversDlg
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grpIRCommands As System.Windows.Forms.GroupBox
+    Friend WithEvents lstIRCommands As System.Windows.Forms.ListBox
+    Friend WithEvents grpSerialCommands As System.Windows.Forms.GroupBox
+    Friend WithEvents btnDeleteSerialCommand As System.Windows.Forms.Button
+    Friend WithEvents btnNewSerialCommand As System.Windows.Forms.Button
+    Friend WithEvents grpCommand As System.Windows.Forms.GroupBox
+    Friend WithEvents lblRevisionName As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents btnRenameSerialCommand As System.Windows.Forms.Button
+    Friend WithEvents btnRenameIRCommand As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteIRCommand As System.Windows.Forms.Button
+    Friend WithEvents btnNewIRCommand As System.Windows.Forms.Button
+    Friend WithEvents btnChangeRevision As System.Windows.Forms.Button
+    Friend WithEvents btnChangeDevice As System.Windows.Forms.Button
+    Friend WithEvents btnChangeDeviceType As System.Windows.Forms.Button
+    Friend WithEvents grpDriverInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlDeviceIRButtons As System.Windows.Forms.Panel
+    Friend WithEvents pnlIRCommand As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblCommandTypeLabel As System.Windows.Forms.Label
+    Friend WithEvents lblCommandBytesCountLabel As System.Windows.Forms.Label
+    Friend WithEvents lblCommandBytesCount As System.Windows.Forms.Label
+    Friend WithEvents lblCommandType As System.Windows.Forms.Label
+    Friend WithEvents pnlSerialCommand As System.Windows.Forms.Panel
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents lblSerialUnsupported As System.Windows.Forms.Label
+    Friend WithEvents chkReadIRFromDevice As System.Windows.Forms.CheckBox
+    Friend WithEvents tmrBlinkingButtons As System.Windows.Forms.Timer
+    Friend WithEvents btnReadIr As System.Windows.Forms.Button
+    Friend WithEvents lblIrRederStatus As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents tmrReciveIrdata As System.Windows.Forms.Timer
+    Friend WithEvents btnIrOut As System.Windows.Forms.Button
+    Friend WithEvents grpQuery As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel10 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnQueryDetails As System.Windows.Forms.Button
+    Friend WithEvents lstQueries As System.Windows.Forms.ListBox
+    Friend WithEvents btnRenameQuery As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteQuery As System.Windows.Forms.Button
+    Friend WithEvents cmbxGroupName As System.Windows.Forms.ComboBox
+    Friend WithEvents grpCommandGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents grpPowerCommands As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel11 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txtPowerOffCommand As System.Windows.Forms.TextBox
+    Friend WithEvents txtPowerOnCommand As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuPowerCommands As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuPowerOn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuPowerOff As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnDefaultOff As System.Windows.Forms.Button
+    Friend WithEvents btnDefaultOn As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel12 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnNewQuery As System.Windows.Forms.Button
+    Friend WithEvents grpTables As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel13 As System.Windows.Forms.TableLayoutPanel
+
+End Class
