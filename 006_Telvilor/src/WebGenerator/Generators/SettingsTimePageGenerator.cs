@@ -1,7 +1,6 @@
 using System;
 using System.Text;
 using Telvilor.WebGenerator.Resources;
-using Telvilor.WebGenerator.Configuration;
 
 namespace Telvilor.WebGenerator.Generators
 {
