@@ -544,7 +544,7 @@ namespace KCommDialogs
 
         private void btnFactoryDefaultAddress_Click(object sender, EventArgs e)
         {
-            tb_udpAddress.EditText = "192.168.1.39";
+            tb_udpAddress.EditText = KCommDialogs.Properties.Settings.Default.factoryAddress;
             // The port is reset only when no DefaultPort was given; the last branch therefore
             // assigns an empty string.
             if (string.IsNullOrEmpty(defaultPort))

@@ -131,10 +131,10 @@ namespace kPacket
         {
             if (saveFileDialog1.ShowDialog() == DialogResult.OK)
             {
-                // The whole path is lowercased, and ".lst" anywhere in it counts, so "a.lst.txt"
+                // Case is ignored, and ".lst" anywhere in the path counts, so "a.lst.txt"
                 // is saved without an extra extension.
-                string file = saveFileDialog1.FileName.ToLower();                
-                if (!file.Contains(".lst"))
+                string file = saveFileDialog1.FileName;                
+                if (!file.ToLower().Contains(".lst"))
                 {
                     file = file + ".lst";
                 }

@@ -32,8 +32,8 @@ namespace kPacket
             int i = args.Length;    // get argument counts
             if (i == 0)
             {
-                // console window should be hidden
-                setConsoleWindowVisibility(false, Console.Title);
+                // console window should be hidden (user32 is only there on Windows)
+                if (Environment.OSVersion.Platform == PlatformID.Win32NT) setConsoleWindowVisibility(false, Console.Title);
                 
                 Application.EnableVisualStyles();
                 Application.SetCompatibleTextRenderingDefault(false);

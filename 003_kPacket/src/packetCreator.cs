@@ -63,7 +63,7 @@ namespace kPacket
                 // Add the files to the zip
                 using (ZipFile zip = new ZipFile())
                 {
-                    zip.Password = "PACKET_PASSWORD_PLACEHOLDER";
+                    zip.Password = "123";
                     Console.WriteLine("\r\nCompressing files");
                     for (int i = 0; i < files.Length; i++)
                     {

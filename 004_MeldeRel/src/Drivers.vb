@@ -43,6 +43,37 @@ Public Class Drivers
     Public Shared OVERWRITE_MODE_ALL As Integer = 1
     Public Shared OVERWRITE_MODE_NONE As Integer = 2
 
+    Private Shared defaultDriverFileName As String = ""
+    ''' <summary>
+    ''' The library file LoadDefault reads; the commands tree driversTree.xml sits beside it.
+    ''' </summary>
+    Public Shared Sub SetDefaultDriverFileName(ByVal fileName As String)
+        defaultDriverFileName = fileName
+    End Sub
+
+    Private Function GetCommandsTreeFileName() As String
+        Return defaultDriverFileName.Substring(0, defaultDriverFileName.LastIndexOf("\") + 1) & "driversTree.xml"
+    End Function
+
+    Public Function GetCommandsTreeXml() As CommandsTreeXml
+        Return New CommandsTreeXml(GetCommandsTreeFileName())
+    End Function
+
+    ''' <summary>
+    ''' Adds the groups and commands of the given tree file (from an opened project) to the
+    ''' working directory's tree.
+    ''' </summary>
+    Public Sub CombineCommandsTreeXml(ByVal fileName As String)
+        If Not System.IO.File.Exists(fileName) Then Return
+        Dim tree As CommandsTreeXml = GetCommandsTreeXml()
+        tree.Combine(New CommandsTreeXml(fileName))
+        tree.Save(GetCommandsTreeFileName())
+    End Sub
+
+    Public Function GetCommandsListByGroup(ByVal groupName As String) As List(Of String)
+        Return GetCommandsTreeXml().GetCommandsByGroup(groupName)
+    End Function
+
     Public Function BrowseFolders() As Boolean
         Dim selectedPath As String
         Dim fbDlg As New FolderBrowserDialog
@@ -640,8 +671,8 @@ Public Class Drivers
     ''' when it fails to load.
     ''' </summary>
     Public Shared Function LoadDefault() As Boolean
-        If System.IO.File.Exists((frmMain.defaultDriversFileName)) Then
-            Return Load(frmMain.defaultDriversFileName)
+        If System.IO.File.Exists((defaultDriverFileName)) Then
+            Return Load(defaultDriverFileName)
         End If
 
         If System.IO.File.Exists((frmMain.defaultDriversFileNameOld)) Then

@@ -36,6 +36,8 @@ Public Enum AnswerFormat As Integer
     ASCII
     ASCII_BASE_16
     BIT
+    None
+    String_Answer
 End Enum
 
 Public Enum EndainType As Integer

@@ -81,6 +81,10 @@ Partial Public Class GroupLabelLcd
         End Set
     End Property
 
+    Public Sub New()
+        _label = String.Empty
+    End Sub
+
     Public Sub New(ByVal label As String)
         Me.New()
         ' The Label setter runs, so its GUI refresh applies here too.

@@ -285,7 +285,7 @@ Public Class KScript
 
                         indexcounter += 1
                         my_image_ID = MainKsc.GetQueryToCmsName(query.QueryName)
-                        strline = my_image_ID & "=" & DriverManager.QueryDetailsControl.CommandDataStringInDec(query.QueryCommand, True)
+                        strline = my_image_ID & "=" & DriverManager.QueryDetails.CommandDataStringInDec(query.QueryCommand, True)
                         sb.Append(vbCrLf & strline)
 
                     Next
@@ -304,7 +304,7 @@ Public Class KScript
                             'If no, then make his reply empty, to not interface with a similar query without waiting time
                             If Not query.QueryReply.Replace("""", String.Empty) = String.Empty Then
                                 my_image_ID = MainKsc.GetQueryToIdentifierVar(query.QueryName)
-                                strline = my_image_ID & "=" & DriverManager.QueryDetailsControl.CommandDataStringInDec(query.QueryReply, True)
+                                strline = my_image_ID & "=" & DriverManager.QueryDetails.CommandDataStringInDec(query.QueryReply, True)
                                 tempStringBuilder.Append(vbCrLf & strline)
                             Else
                                 ' An empty reply stops generation of this kdr and of portdef.ini;
@@ -319,7 +319,7 @@ Public Class KScript
 
                     For Each query As DriverManager.Query In driverquerys
                         my_image_ID = MainKsc.GetQueryToFormatsVar(query.QueryName)
-                        strline = my_image_ID & "=" & DriverManager.QueryDetailsControl.generateQueryString(query.QueryFormat)
+                        strline = my_image_ID & "=" & DriverManager.QueryDetails.generateQueryString(query.QueryFormat)
                         tempStringBuilder.Append(vbCrLf & strline)
                     Next
 
@@ -337,7 +337,7 @@ Public Class KScript
                                 list.Add(trig.ResultID)
                             End If
                         Next
-                        strline = DriverManager.QueryDetailsControl.getExpectedResultKdrString(query, list)
+                        strline = DriverManager.QueryDetails.getExpectedResultKdrString(query, list)
                         tempStringBuilder.Append(vbCrLf & strline)
                     Next
                 End If

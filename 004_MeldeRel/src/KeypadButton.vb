@@ -268,6 +268,10 @@ Partial Public Class KeypadButton
         End Set
     End Property
 
+    Public Sub New()
+        _label = String.Empty
+    End Sub
+
 	Public Sub New(ByVal index As Integer)
 		Me.New()
 		Me.Index = index

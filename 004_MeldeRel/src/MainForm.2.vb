@@ -94,7 +94,7 @@ Partial Public Class MainForm
         AddHandler _portManager.projectManagerChanged, AddressOf projectManagerChanged
         AddHandler _portManager.triggersChanged, AddressOf triggersChanged
         AddHandler _deviceSettings.knetSetFileChanged, AddressOf knetSetFileChanged
-        AddHandler _deviceSettings.reconnect, AddressOf reconnectDevice
+        AddHandler _deviceSettings.reconnect, AddressOf Reconnect
 
 
         If System.Diagnostics.Debugger.IsAttached Then SetHiddenPropertiesToVisible()

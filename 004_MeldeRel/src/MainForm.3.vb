@@ -83,9 +83,7 @@ Partial Public Class MainForm
 
         ' Go through the ports of the active control module
         For Each curPort As GeneralPort In From curPort1 In _projectNavigator.ActiveControlModule.Ports _
-                                             Where TypeOf curPort1 Is Port _
-                                             AndAlso CType(curPort1, Port).Direction = 0 _
-                                             AndAlso CType(curPort1, Port).Type = 11
+                                             Where curPort1.DriverTreeNode IsNot Nothing
             Dim curRevision As Revision = GetDriverRevision(curPort.DriverTreeNode.strVendor,
                                                             curPort.DriverTreeNode.strDevice,
                                                             curPort.DriverTreeNode.strRevision)
@@ -103,9 +101,7 @@ Partial Public Class MainForm
         ' Go through the ports of all control modules
         For Each curPort As GeneralPort In From curModule As ControlModule In _activeMasterController.ControlModules _
                                              From curPort1 As GeneralPort In curModule.Ports _
-                                             Where TypeOf curPort1 Is Port _
-                                             AndAlso CType(curPort1, Port).Direction = 1 _
-                                             AndAlso CType(curPort1, Port).Type = 11 _
+                                             Where curPort1.DriverTreeNode IsNot Nothing _
                                              Select curPort1
             Dim curRevision As Revision =
                     GetDriverRevision(curPort.DriverTreeNode.strVendor, curPort.DriverTreeNode.strDevice,
@@ -402,7 +398,7 @@ Partial Public Class MainForm
 
                 ' The overwrite mode is set before the project's .drv files are merged into the
                 ' shared driver store.
-                Drivers.SetOverwriteMode(Drivers.OVERWRITE_MODE_NA)
+                Drivers.GetInstance().SetOverwriteMode(Drivers.OVERWRITE_MODE_NA)
                 Dim contents As String() = System.IO.Directory.GetFiles(tempFolder)
                 For Each filePath As String In contents
                     Dim shortFileName As String = filePath.Substring(filePath.LastIndexOf("\") + 1, filePath.Length - filePath.LastIndexOf("\") - 1)

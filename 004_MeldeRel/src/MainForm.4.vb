@@ -73,7 +73,7 @@ Partial Public Class MainForm
         ' The driver dialog runs only on OK with a driver selected.
         If dlg.ShowDialog(New DriverManager.DriverTreeNode("", "", ""), False, DriverManager.DriversTreeDlg.DriverLevels.Driver, True, True, True) = Windows.Forms.DialogResult.OK And Not dlg.GetSelectedDriver Is Nothing Then
             DriverNode = dlg.GetSelectedDriver()
-            Dim driverDlg As New DriverManager.DriverManagerDlg
+            Dim driverDlg As New DriverManager.ManageDriversDlg
             driverDlg.SetDrivers(DriverManager.Drivers.GetInstance)
             driverDlg.setSelectedDriver(DriverNode)
             driverDlg.SetConnection(currentConnection)

@@ -110,7 +110,7 @@ Partial Public Class MainForm
                     Next
                     If Not isExistUsb Then
                         usbDriverFrom.ShowDialog()
-                        ShowUsbDriverMsg = usbDriverFrom.showUsbDriverMsg
+                        ShowUsbDriverMsg = Globals.ShowUsbDriverMsg
                         rk.Close()
                     Else
                         rk.Close()
@@ -118,7 +118,7 @@ Partial Public Class MainForm
                 Else
                     ' A missing class key is treated the same as a missing driver.
                     usbDriverFrom.ShowDialog()
-                    ShowUsbDriverMsg = usbDriverFrom.showUsbDriverMsg
+                    ShowUsbDriverMsg = Globals.ShowUsbDriverMsg
                 End If
             End If
         End If

@@ -21,6 +21,19 @@ Public Class Query
     ''' </summary>
     Public Shared _polingTime As String = "30"
     Public Shared _timeOut As String = "5"
+    ''' <summary>
+    ''' The reply the script waits for when the query has no reply time limit.
+    ''' </summary>
+    Public QueryReply As String = ""
+
+    ''' <summary>
+    ''' Time in ms the reply may take: the shared time-out, which is given in seconds.
+    ''' </summary>
+    Public ReadOnly Property MaxAllowedTimeInterval As Integer
+        Get
+            Return CInt(Val(_timeOut) * 1000)
+        End Get
+    End Property
 
     ''' <summary>
     ''' Builds alert registration lines for the given port. Example: alert values 1000 and 2000 give
@@ -30,10 +43,10 @@ Public Class Query
         If query Is Nothing Then Return Nothing
 
         Select Case query.QueryType
-            Case QueryType.POWER_STATUS
+            Case QueryType.POWER
                 ' POWER_STATUS registers one line whatever the alerts list holds.
                 Return "Register_Alert_Str(" + curPortName + ",""POWER_STATUS"",""*"")" + vbCrLf
-            Case QueryType.LAMP_HOURS
+            Case QueryType.LAMP_HOUR
 
                 ' Alerts(0) is the warning threshold and Alerts(1) the error threshold; later
                 ' entries are ignored and values are inserted as text unchecked.

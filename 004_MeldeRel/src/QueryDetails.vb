@@ -356,6 +356,14 @@ Public Class QueryDetails
         End If
         Return expectedResult
     End Function
+    ''' <summary>
+    ''' As above for the results that query triggers use; a ResultID is the position among the
+    ''' results that have a command string, as QueryEvents lists them.
+    ''' </summary>
+    Public Function getExpectedResultKdrString(ByVal currentQ As Query, ByVal resultIds As List(Of Integer)) As String
+        Dim listed = currentQ.QueryExceptedResult.Where(Function(r) Not String.IsNullOrEmpty(r._commandString)).ToArray()
+        Return getExpectedResultKdrString(currentQ, resultIds.Where(Function(i) i >= 0 And i < listed.Length).Select(Function(i) listed(i)).ToArray())
+    End Function
     '-------------------------------------------------------------------------------------------------------------
     Public Function generateQueryString(ByVal _queryFormat As QueryFormat) As String
 
@@ -369,7 +377,7 @@ Public Class QueryDetails
                 result += """C"""
             Case Global.MeldeRel.StopFiled.BY_LENGTH
                 result += """L"""
-            Case Global.MeldeRel.StopFiled.BY_RESPONSE
+            Case Global.MeldeRel.StopFiled.END_OF_RES
                 result += """E"""
         End Select
 
@@ -381,13 +389,13 @@ Public Class QueryDetails
         result += "," & _queryFormat.StopValue & ","
 
         Select Case _queryFormat.AnswerFormat
-            Case Global.MeldeRel.AnswerFormat.ASCCI10
+            Case Global.MeldeRel.AnswerFormat.ASCII
                 result += """A"","
-            Case Global.MeldeRel.AnswerFormat.BINARY
+            Case Global.MeldeRel.AnswerFormat.BINARY_HEX
                 result += """B"","
             Case Global.MeldeRel.AnswerFormat.BIT
                 result += """T"","
-            Case Global.MeldeRel.AnswerFormat.ASCCI16
+            Case Global.MeldeRel.AnswerFormat.ASCII_BASE_16
                 result += """H"","
         End Select
 
@@ -399,9 +407,9 @@ Public Class QueryDetails
 
         Else
             Select Case _queryFormat.EndianType
-                Case Global.MeldeRel.EndainType.BIG
+                Case Global.MeldeRel.EndainType.BIG_ENDIAN
                     result += """B"","
-                Case Global.MeldeRel.EndainType.LITTLE
+                Case Global.MeldeRel.EndainType.LITTLE_ENDIAN
                     result += """L"","
             End Select
         End If
@@ -410,9 +418,9 @@ Public Class QueryDetails
             Case Global.MeldeRel.ResponseUnits.HOUR
                 result += """H"""
 
-            Case Global.MeldeRel.ResponseUnits.MINUTE
+            Case Global.MeldeRel.ResponseUnits.MINUTES
                 result += """M"""
-            Case Global.MeldeRel.ResponseUnits.SECOND
+            Case Global.MeldeRel.ResponseUnits.SECONDS
                 result += """S"""
             Case Global.MeldeRel.ResponseUnits.NONE
                 result += """N"""
@@ -599,8 +607,8 @@ Public Class QueryDetails
     End Function
 
     '-------------------------------------------------------------------------------------------------------------
-    Public Function CommandDataStringInDec(ByVal commandStr As String) As String
-        Return BytesVectorToDecimal(CommandDataToBytes(commandStr))
+    Public Function CommandDataStringInDec(ByVal commandStr As String, Optional ByVal numbersAreHex As Boolean = False) As String
+        Return BytesVectorToDecimal(Drivers.GetInstance.MixList2Bytes(commandStr, numbersAreHex))
     End Function
     '-------------------------------------------------------------------------------------------------------------
     Private Function CommandDataToBytes(ByVal commandStr As String) As Byte()

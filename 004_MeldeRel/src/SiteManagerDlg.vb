@@ -89,7 +89,7 @@ Public Class SiteManagerDlg
     ''' <summary>
     ''' Each found device is appended and the whole tree is rebuilt.
     ''' </summary>
-    Public Sub DiscoverDeviceFoundEventHandler(ByVal device As DeviceDetail) Handles communicationInstance.DiscoverDeviceFound
+    Public Sub DiscoverDeviceFoundEventHandler(ByVal device As GeneralComm.DeviceDetail) Handles communicationInstance.DiscoverDeviceFound
         Dim length As Integer = If(devices Is Nothing, 0, devices.Length)
         ' The upper bound becomes the old length, so the array grows by one and the new device
         ' takes the last slot. A Nothing array gives length 0 and becomes a one-element array.

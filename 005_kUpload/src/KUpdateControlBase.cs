@@ -33,6 +33,7 @@ namespace kUpload
             PROCCESS_CANCEL = 1,        //Proccess was cancel
             PROCCESS_ERROR = 2,       //An error has ocurred durint proccessing
             UNIT_WAS_RESET = 3,         // Unit was reset by proccess
+            INIT_CONTROL = 4,           // Control must be initialized again
 
         } ;
         /// <summary>

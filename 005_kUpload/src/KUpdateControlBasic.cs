@@ -19,7 +19,9 @@ namespace kUpload
             PROCCESS_OK = 0,
             PROCCESS_CANCEL = 1,
             PROCCESS_ERROR = 2,
-            UNIT_WAS_RESET = 3
+            UNIT_WAS_RESET = 3,
+            FINISHED = PROCCESS_OK,
+            ERROR = PROCCESS_ERROR
 
         }
         public delegate void eventHasOcurredHandler(EVENT_STATUS status,string message);

@@ -70,7 +70,7 @@ namespace Telvilor.Internal.Configuration
                 {
                     // With no "\r\n" left, the row ends one character before the end of the text,
                     // so the last character of an unterminated last row is not read. LoadFromFile
-                    // sidesteps this because AppendLine ends every row with "\r\n".
+                    // sidesteps this because it ends every row with "\r\n".
                     endPosition = iniFileText.Length - 1;
                 }
                 // Once the last "\r\n" has been consumed, startFrom runs past endPosition, and
@@ -164,7 +164,7 @@ namespace Telvilor.Internal.Configuration
                 {
                     if (line.Length != 0)
                     {
-                        sb.AppendLine(line);
+                        sb.Append(line + "\r\n");
                     }
                 }
                 sr.Close();

@@ -55,9 +55,8 @@ namespace Telvilor.WebGenerator.Generators
             }
             else //no logo in ini
             {
-                // This branch also opens LogoFile, which is null or empty here, so the Bitmap
-                // constructor throws instead of falling back to the default logo.
-                Bitmap img = new Bitmap(configuration.WebPageSettings.LogoFile);
+                // The size comes from the default logo among the resources.
+                Bitmap img = new Bitmap(new System.IO.MemoryStream(Resources.ResourceGetter.GetByteArray(Resources.ResourceGetter.RMType.Resources, DEFAULT_LOGO)));
                 res = res.Replace("%LOGO_URL%", DEFAULT_URL);
                 res = res.Replace("%LOGO_HEIGHT%", img.Height.ToString());
                 res = res.Replace("%LOGO_WIDTH%", img.Width.ToString());

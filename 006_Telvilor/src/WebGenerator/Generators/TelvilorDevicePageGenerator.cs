@@ -732,9 +732,8 @@ namespace Telvilor.WebGenerator.Generators
         private string GenerateTextBox(int id, RCControl control)
         {
             string result = "";
-            // The control is also cast as ADIO, and for a TextBox that cast yields null; the ADIN
-            // check compares the port's mode with the control's Name.
-            int port = Int32.Parse((control as ADIO).PortNum);
+            // The ADIN check compares the port's mode with the control's Name.
+            int port = Int32.Parse((control as TextBox).PortNum);
 
             if ((control as TextBox).Function == "ADIN" && this.Configuration.MasterSettings.ADIOMode(port - 1) != (control as TextBox).Name)
             {
@@ -748,11 +747,10 @@ namespace Telvilor.WebGenerator.Generators
             result = result.Replace("%RC_CONTROL_FONT%", (control as TextBox).Font);
             result = result.Replace("%RC_CONTROL_COLOR%", (control as TextBox).GetTextColor());
             result = result.Replace("%RC_COMMAND_NAME%", (control as TextBox).Function);
-            result = result.Replace("%PORT_NUM%", (control as TextBox).Function);
 
             result = result.Replace("%TXTBOX_DESC_LEFT%", ((control as TextBox).GetIntLeft() - 70).ToString());
             result = result.Replace("%TXTBOX_DESC%", (control as TextBox).Desc);
-            result = result.Replace("%PORT_NUM%", (control as ADIO).PortNum);
+            result = result.Replace("%PORT_NUM%", (control as TextBox).PortNum);
 
             return result;
         }

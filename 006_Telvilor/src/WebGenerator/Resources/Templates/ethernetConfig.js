@@ -1,0 +1,2 @@
+var IP = "%IP%";
+var PORT = "%PORT%";
