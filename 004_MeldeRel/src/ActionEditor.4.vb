@@ -216,7 +216,7 @@ Partial Public Class ActionEditor
             ElseIf TypeOf port Is EthernetPort Then
                 Dim netport As EthernetPort = port
                 ' Ethernet ports with the Reserved protocol are left out of both lists.
-                If netport.Properties.Protocol <> EthernetPort.EthernetProtocol.Reserved Then
+                If netport.Properties.Protocol <> EthernetProtocol.Reserved Then
                     Me.cmbSerialPort.Items.Add(port) 'serial combobox
                     Me.ComboBoxSiteCtrlPort.Items.Add(port)
                 End If
@@ -240,7 +240,7 @@ Partial Public Class ActionEditor
                     Me.cmbSerialPort.Items.Add(port)
                 ElseIf TypeOf port Is EthernetPort Then
                     Dim netport As EthernetPort = port
-                    If netport.Properties.Protocol <> EthernetPort.EthernetProtocol.Reserved Then
+                    If netport.Properties.Protocol <> EthernetProtocol.Reserved Then
                         Me.cmbSerialPort.Items.Add(port) 'serial combobox
                         Me.ComboBoxSiteCtrlPort.Items.Add(port)
                     End If

@@ -578,10 +578,10 @@ Public Class CommSocket
         Try
             ' Parsing first rejects text that is not an address. The catch then retries with
             ' Connect(host, port), which accepts a host name.
-            connection._IPAddress = IPAddress.Parse(IPStr).ToString
+            connection._IPAddress = System.Net.IPAddress.Parse(IPStr).ToString
             connection._UDPPort = DevicePort
             udpClientSocket = New UdpClient()
-            udpClientSocket.Connect(New IPEndPoint(IPAddress.Parse(connection._IPAddress), connection._UDPPort))
+            udpClientSocket.Connect(New IPEndPoint(System.Net.IPAddress.Parse(connection._IPAddress), connection._UDPPort))
         Catch ex As Exception
             If ex.Message.Contains("invalid IP address") Then
                 udpClientSocket.Connect(IPStr, DevicePort)
@@ -602,7 +602,7 @@ Public Class CommSocket
         ' IPAddress.Parse sees it.
         CheckIPvalidation(pIPAddress)
         Dim RC As Integer
-        Dim devIP As IPAddress = IPAddress.Parse(pIPAddress)
+        Dim devIP As System.Net.IPAddress = System.Net.IPAddress.Parse(pIPAddress)
         Dim devEndPoint As New IPEndPoint(devIP, 50000)
         Dim timeoutTime As DateTime
         Dim newBuff As Byte()
@@ -676,7 +676,7 @@ Public Class CommSocket
 
     Public Function CommunicateWithDeviceUDPForFwFunction(ByVal pIPAddress As String, ByVal pPort As Integer, ByVal f As FileStream, ByRef rBuff As Byte()) As Integer
         CheckIPvalidation(pIPAddress)
-        Dim devIP As IPAddress = IPAddress.Parse(pIPAddress)
+        Dim devIP As System.Net.IPAddress = System.Net.IPAddress.Parse(pIPAddress)
         Dim devEndPoint As New IPEndPoint(devIP, 50000)
         Dim timeoutTime As DateTime
         Dim newEndPoint As IPEndPoint
@@ -796,7 +796,7 @@ Public Class CommSocket
 
     Public Function CommunicateWithDeviceUDPForSendingFiles(ByVal pIPAddress As String, ByVal pPort As Integer, ByVal f As MemoryStream, ByRef rBuff As Byte()) As Integer
         CheckIPvalidation(pIPAddress)
-        Dim devIP As IPAddress = IPAddress.Parse(pIPAddress)
+        Dim devIP As System.Net.IPAddress = System.Net.IPAddress.Parse(pIPAddress)
         Dim devEndPoint As New IPEndPoint(devIP, 50000)
         Dim timeoutTime As DateTime
         Dim newEndPoint As IPEndPoint
@@ -923,7 +923,7 @@ Public Class CommSocket
 
     Public Function CommunicateWithDeviceUDPForSendingConfScript(ByVal pIPAddress As String, ByVal pPort As Integer, ByVal packets As Byte()(), ByRef rBuff As Byte()) As Integer
         CheckIPvalidation(pIPAddress)
-        Dim devIP As IPAddress = IPAddress.Parse(pIPAddress)
+        Dim devIP As System.Net.IPAddress = System.Net.IPAddress.Parse(pIPAddress)
         Dim devEndPoint As New IPEndPoint(devIP, 50000)
         Dim timeoutTime As DateTime
         Dim newEndPoint As IPEndPoint
@@ -1059,7 +1059,7 @@ gotCOmplete:
 #Region "Device Discovery - Ethernet"
 
     ' Timeout is milliseconds, retuen -1 when executing error; 
-    Public Function UDPDiscoverDevices(ByVal timeout As Integer, ByRef p_devices As DeviceDetail()) As Integer
+    Public Function UDPDiscoverDevices(ByVal timeout As Integer, ByRef p_devices As GeneralComm.DeviceDetail()) As Integer
         ' Runs discovery on the caller's thread and returns the count. Devices are reported
         ' through DiscoverDeviceFound.
         Me.threadDiscoverTimeout = timeout
@@ -1097,7 +1097,7 @@ gotCOmplete:
             ' so it keeps polling the socket the whole time.
             newSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, True)
 
-            newEndPoint = New IPEndPoint(IPAddress.Parse("255.255.255.255"), 50000)
+            newEndPoint = New IPEndPoint(System.Net.IPAddress.Parse("255.255.255.255"), 50000)
 
             len = newSocket.SendTo(discoveryString, 0, discoveryString.Length, SocketFlags.None, newEndPoint)
 
@@ -1121,7 +1121,7 @@ gotCOmplete:
                         Dim ts As DateTime = Now
                         Dim seed As Integer = (ts.Ticks Mod Integer.MaxValue)
                         Static setRnd As New Random(seed)
-                        Dim strdevice As DeviceDetail = New DeviceDetail
+                        Dim strdevice As GeneralComm.DeviceDetail = New GeneralComm.DeviceDetail
                         strdevice.ip = "192.168." & setRnd.Next(255) & "." & setRnd.Next(255)
                         strdevice.name = "SV-551"
                         strdevice.motherboard = 1
@@ -1177,7 +1177,7 @@ gotCOmplete:
             newSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, True)
 
             ' This variant broadcasts to port 2243, while UDPDiscoverDevicesSync uses 50000.
-            newEndPoint = New IPEndPoint(IPAddress.Parse("255.255.255.255"), 2243)
+            newEndPoint = New IPEndPoint(System.Net.IPAddress.Parse("255.255.255.255"), 2243)
 
             len = newSocket.SendTo(discoveryString, 0, discoveryString.Length, SocketFlags.None, newEndPoint)
 

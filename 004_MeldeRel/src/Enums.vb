@@ -5,6 +5,7 @@
 Public Enum EthernetProtocol As Integer
     TCP
     UDP
+    Reserved
 End Enum
 
 ''' <summary>

@@ -596,7 +596,7 @@ Partial Class MainForm
         DockPaneStripToolWindowGradient1.InactiveTabGradient = TabGradient7
         DockPaneStripSkin1.ToolWindowGradient = DockPaneStripToolWindowGradient1
         DockPanelSkin1.DockPaneStripSkin = DockPaneStripSkin1
-        Me.DockPanel1.Skin = DockPanelSkin1
+        Me.DockPanel1.Theme = New DockTheme.PlainTheme()
         Me.DockPanel1.TabIndex = 30
         '
         'AutoSaveTimer

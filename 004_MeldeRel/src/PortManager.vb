@@ -781,7 +781,7 @@ Public Class PortManager
             Dim position As Integer = 100
             Dim rectangle As PdfSharp.Drawing.XRect
             rectangle = New PdfSharp.Drawing.XRect(40, position, 450, 20)
-            textFormatter.DrawString("Triggers Replaced", fontBold, New Drawing.SolidBrush(KMain.KStyle.K_STYE_BUTTON_NORMAL), rectangle, PdfSharp.Drawing.XStringFormats.TopLeft)
+            textFormatter.DrawString("Triggers Replaced", fontBold, New PdfSharp.Drawing.XSolidBrush(PdfSharp.Drawing.XColor.FromArgb(KMain.KStyle.K_STYE_BUTTON_NORMAL.ToArgb())), rectangle, PdfSharp.Drawing.XStringFormats.TopLeft)
             position += 20
             For Each trigger As BasicTrigger In ActiveMasterController.Triggers.Triggers
                 rectangle = New PdfSharp.Drawing.XRect(40, position, 450, 20)

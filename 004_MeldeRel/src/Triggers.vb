@@ -523,7 +523,7 @@ Public Class Triggers
                 If trgr Is Nothing Then
                     trgr = New ADIOTrigger
                 ElseIf Not Dialog.adiomode = existingTrigger.AdioMode Or Not Dialog.adioport.PortAddress.Equals(existingTrigger.Port.PortAddress) Then
-                    If KMain.MessageDialog.ShowDialog(Me, "Warning", "You are about to overwrite the existing trigger of this kind, continue?", 1, True) = DialogResult.No Then
+                    If KMain.MessageDialog.ShowDialog(Me, "Warning", "You are about to overwrite the existing trigger of this kind, continue?", 1, True) <> DialogResult.OK Then
                         Return
                     Else
                         ActiveMasterController.Triggers.Remove(trgr)
@@ -739,7 +739,7 @@ Public Class Triggers
                 trgr.UpperThreshold = Dialog.maxvalue
                 ActiveMasterController.Triggers.Add(trgr)
             Else
-                If KMain.MessageDialog.ShowDialog(Me, "Warning", "You are about to overwrite the existing trigger of this kind, continue?", 1, True) = DialogResult.No Then
+                If KMain.MessageDialog.ShowDialog(Me, "Warning", "You are about to overwrite the existing trigger of this kind, continue?", 1, True) <> DialogResult.OK Then
                     Return
                 End If
             End If

@@ -77,7 +77,12 @@ namespace kUpload
             //The form arrives always disabled
             enableControls(false);
 
+            // System.Deployment is empty under Mono: there is no ClickOnce, the window opens anyway.
+            try { setAddRemoveProgramsIcon(); } catch (TypeLoadException) { }
+        }
 
+        private void setAddRemoveProgramsIcon()
+        {
             // For a ClickOnce install, the Add/Remove Programs icon is set once, on the first run
             // after an install or update.
             if (System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed && 

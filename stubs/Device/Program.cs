@@ -3,7 +3,7 @@
 // ("#NAME?\r" -> "~01@NAME Room\r\n", ERR for unknown commands and bad values), takes file loads
 // (READY, the packets, length and CRC check, OK), answers the programs' UDP discovery and serves
 // the last loaded project file over HTTP as /projectFile.kpr.
-// Usage: mono Device.exe [tcpPort=5000] [udpPort=50000] [httpPort=8080]
+// Usage: mono Device.exe [tcpPort=5000] [udpPort=50000] [httpPort=8080] [model=SV-551]
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -24,8 +24,9 @@ namespace Device
             int tcp = args.Length > 0 ? int.Parse(args[0]) : 5000;
             int udp = args.Length > 1 ? int.Parse(args[1]) : 50000;
             int http = args.Length > 2 ? int.Parse(args[2]) : 8080;
-            new Unit(tcp, udp, http);
-            Console.WriteLine("Device stand-in on 127.0.0.1: TCP " + tcp + ", UDP " + udp + ", HTTP " + http);
+            var unit = new Unit(tcp, udp, http);
+            if (args.Length > 3) unit.state["MODEL"] = args[3];
+            Console.WriteLine("Device stand-in (" + unit.state["MODEL"] + ") on 127.0.0.1: TCP " + tcp + ", UDP " + udp + ", HTTP " + http);
             Thread.Sleep(Timeout.Infinite);
         }
     }
@@ -53,7 +54,7 @@ namespace Device
         /// <summary>The unit's settings: "COMMAND" or "COMMAND KEY" -> value.</summary>
         public readonly Dictionary<string, string> state = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase)
         {
-            { "MODEL", "SL-240C" }, { "NAME", "Room-1" }, { "VERSION", "1.20" }, { "SN", "00000000000001" },
+            { "MODEL", "SV-551" }, { "NAME", "Room-1" }, { "VERSION", "1.20" }, { "SN", "00000000000001" },
             { "PROT-VER", "3000:2.0" }, { "MACH-NUM", "1" }, { "NTIP", "127.0.0.1" }, { "NTGT", "127.0.0.1" },
             { "NTMSK", "255.0.0.0" }, { "NTMC", "00-1D-56-00-00-01" }, { "NTDH", "0" }, { "ETHP", "5000" },
             { "ETHP TCP", "5000" }, { "ETHP UDP", "50000" }, { "NET-DNS 1", "127.0.0.1" }, { "NET-DNS 2", "127.0.0.1" },

@@ -111,35 +111,32 @@ namespace KComm.Connections
             ConnectionError?.Invoke();
         }
 
+        /// <summary>
+        /// Each complete line goes to the protocol before a waiting call sees it, so what the
+        /// protocol keeps (version, login) is set when the call returns; the events are raised after.
+        /// </summary>
         void Received(byte[] buffer, int count)
         {
-            var lines = new List<string>();
+            var raise = new List<Action>();
             lock (sync)
             {
                 for (int i = 0; i < count; i++)
                 {
                     received.Add(buffer[i]);
                     line.Add(buffer[i]);
-                    if (buffer[i] == endByte)
-                    {
-                        lines.Add(Encoding.ASCII.GetString(line.ToArray()));
-                        line.Clear();
-                    }
+                    if (buffer[i] != endByte) continue;
+                    string l = Encoding.ASCII.GetString(line.ToArray());
+                    line.Clear();
+                    Utils.writeToLogFile("Received: " + l.Trim());
+                    Action r = protocol.Parse(l);
+                    // The answer to a SendCommandWaitResponse that asked not to raise it stays quiet.
+                    if (quietReply != null && l.Contains("@" + quietReply)) quietReply = null;
+                    else if (r != null) raise.Add(r);
                 }
                 _buffer_data = received.ToArray();
                 Monitor.PulseAll(sync);
             }
-            foreach (string l in lines)
-            {
-                Utils.writeToLogFile("Received: " + l.Trim());
-                // The answer to a SendCommandWaitResponse that asked not to raise it stays quiet.
-                if (quietReply != null && l.Contains("@" + quietReply))
-                {
-                    quietReply = null;
-                    continue;
-                }
-                protocol.Parse(l);
-            }
+            raise.ForEach(r => r());
         }
 
         public void Send(string command)
@@ -246,9 +243,10 @@ namespace KComm.Connections
         public string SendCommandWaitResponse(string command, string[] parameters, bool query, bool raiseEvent = true)
         {
             string wire = protocol.WireName(command);
-            quietReply = raiseEvent ? null : wire;
+            lock (sync) quietReply = raiseEvent ? null : wire;
             string reply = Exchange(Encoding.ASCII.GetBytes(protocol.BuildCommand(command, parameters, query)),
                                     t => CompleteLine(t) && (t.Contains("@" + wire) || t.Contains("ERR")), DEFAULT_TIMEOUT);
+            lock (sync) quietReply = null;
             return Protocol3000.Value(reply);
         }
 

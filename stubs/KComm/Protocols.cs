@@ -38,15 +38,15 @@ namespace KComm.Protocols
             return command;
         }
 
-        /// <summary>Splits one reply line and raises dataReceived.</summary>
-        public virtual void Parse(string line)
+        /// <summary>Takes one reply line; returns what raises dataReceived for it, null for none.</summary>
+        public virtual Action Parse(string line)
         {
-            OnDataReceived(new[] { line.Trim() }, "DATA", 0);
+            return () => dataReceived?.Invoke(new[] { line.Trim() }, "DATA", 0);
         }
 
-        protected void OnDataReceived(string[] data, string type, int kid)
+        protected Action Raise(string[] data, string type, int kid)
         {
-            dataReceived?.Invoke(data, type, kid);
+            return () => dataReceived?.Invoke(data, type, kid);
         }
     }
 
@@ -97,11 +97,11 @@ namespace KComm.Protocols
             return space < 0 ? "" : rest.Substring(space + 1).Trim();
         }
 
-        public override void Parse(string line)
+        public override Action Parse(string line)
         {
             line = line.Trim();
             int tilde = line.IndexOf('~'), at = line.IndexOf('@');
-            if (tilde < 0 || at < tilde) return;
+            if (tilde < 0 || at < tilde) return null;
             int kid;
             int.TryParse(line.Substring(tilde + 1, at - tilde - 1), out kid);
             string rest = line.Substring(at + 1).Trim();
@@ -119,7 +119,7 @@ namespace KComm.Protocols
             if (wire == "LOGIN" && value.EndsWith("OK"))
                 loginType = value.StartsWith("ADMIN", StringComparison.OrdinalIgnoreCase) ? LOGIN.LOGIN_ADMIN : LOGIN.LOGIN_USER;
 
-            OnDataReceived(value == "" ? new[] { rest } : value.Split(','), type, kid);
+            return Raise(value == "" ? new[] { rest } : value.Split(','), type, kid);
         }
     }
 

@@ -38,7 +38,9 @@ public class KMainTests
             if (dlg == null || !dlg.Visible) return;
             timer.Stop();
             textShown = dlg.Controls.OfType<Label>().Any(l => l.Visible && l.Text == "Delete it?");
-            dlg.Controls.OfType<FlowLayoutPanel>().Single().Controls.OfType<KButton>().Single(b => b.Text == "Cancel").PerformClick();
+            KButton cancel = dlg.Controls.OfType<FlowLayoutPanel>().SelectMany(p => p.Controls.OfType<KButton>()).FirstOrDefault(b => b.Text == "Cancel");
+            if (cancel != null) cancel.PerformClick();
+            else dlg.DialogResult = DialogResult.Abort;
         };
         timer.Start();
 

@@ -15,7 +15,7 @@ namespace KCommDialogs.Properties {
         
         [global::System.Configuration.UserScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
-        [global::System.Configuration.DefaultSettingValueAttribute("192.168.1.39")]
+        [global::System.Configuration.DefaultSettingValueAttribute("")]
         public string udpAddress {
             get {
                 return ((string)(this["udpAddress"]));
@@ -109,15 +109,12 @@ namespace KCommDialogs.Properties {
             }
         }
         
-        [global::System.Configuration.UserScopedSettingAttribute()]
+        [global::System.Configuration.ApplicationScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         [global::System.Configuration.DefaultSettingValueAttribute("192.168.1.39")]
         public string factoryAddress {
             get {
                 return ((string)(this["factoryAddress"]));
-            }
-            set {
-                this["factoryAddress"] = value;
             }
         }
     }
