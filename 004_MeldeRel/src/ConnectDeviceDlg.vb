@@ -36,7 +36,7 @@ Public Class ConnectDeviceDlg
                 If txtLoalPort.Text <> CommSocket.GetInstance.UdpLocalEndPoint.ToString() Then
                     ' Integer.Parse throws FormatException when the local port text is not a
                     ' number.
-                    CommSocket.GetInstance.UdpLocalEndPoint = New IPEndPoint(IPAddress.Any, Integer.Parse(txtLoalPort.Text))
+                    CommSocket.GetInstance.UdpLocalEndPoint = New IPEndPoint(System.Net.IPAddress.Any, Integer.Parse(txtLoalPort.Text))
                 End If
             End If
 
@@ -188,11 +188,11 @@ Public Class ConnectDeviceDlg
             ' A non-positive or unparsable stored port is normalised to 0.
             If Integer.Parse(txtLoalPort.Text) <= 0 Then
                 txtLoalPort.Text = "0"
-                CommSocket.GetInstance.UdpLocalEndPoint = New IPEndPoint(IPAddress.Any, 0)
+                CommSocket.GetInstance.UdpLocalEndPoint = New IPEndPoint(System.Net.IPAddress.Any, 0)
             End If
         Catch
             txtLoalPort.Text = "0"
-            CommSocket.GetInstance().UdpLocalEndPoint = New IPEndPoint(IPAddress.Any, 0)
+            CommSocket.GetInstance().UdpLocalEndPoint = New IPEndPoint(System.Net.IPAddress.Any, 0)
         End Try
 
         '--------get device COM ports---------------

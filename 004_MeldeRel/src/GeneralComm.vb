@@ -604,7 +604,7 @@ Public Module GeneralComm
     End Function
 
     Public Function IsCommandIR(ByVal cmd As Command) As Boolean
-        Return (cmd.Port = PortGroupId.IR)
+        Return cmd.IsIR
     End Function
 
     ''' <summary>

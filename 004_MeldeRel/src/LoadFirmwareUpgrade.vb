@@ -410,7 +410,7 @@ Public Class LoadFirmwareUpgrade
                                                             result = CommSocket.GetInstance.CommunicateWithConnectedDevice(cCloseBytes, comunicationResponse)
                                                         End If
                                                         bufferString = Encoding.ASCII.GetString(comunicationResponse)
-                                                        Dim connectedIP As IPAddress = IPAddress.Parse(frmMain.currentConn.IP)
+                                                        Dim connectedIP As System.Net.IPAddress = System.Net.IPAddress.Parse(frmMain.currentConn.IP)
                                                         Dim connectedEndPoint As New IPEndPoint(connectedIP, frmMain.currentConn.Port)
                                                         ProgressBar1.Value = 90
                                                         lblLeftTime.Text = "Uploading ..." & vbNewLine & ProgressBar1.Value.ToString & "% Completed"

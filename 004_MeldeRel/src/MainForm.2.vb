@@ -110,7 +110,7 @@ Partial Public Class MainForm
         tabStripSkin.TabGradient.EndColor = Color.FromArgb(3, 93, 176)
         tabStripSkin.TabGradient.TextColor = Color.FromArgb(219, 220, 222)
         tabStripSkin.TextFont = New Font("Arial", 8)
-        DockPanel1.Skin.AutoHideStripSkin = tabStripSkin
+        DockPanel1.Theme.Skin.AutoHideStripSkin = tabStripSkin
 
         Dim tabSkin As New DockPaneStripSkin
         tabSkin.DocumentGradient.DockStripGradient.StartColor = KStyle.K_STYE_BUTTON_NORMAL
@@ -136,7 +136,7 @@ Partial Public Class MainForm
         tabSkin.ToolWindowGradient.ActiveCaptionGradient.TextColor = Color.White
         tabSkin.TextFont = New Font("Arial", 8)
 
-        DockPanel1.Skin.DockPaneStripSkin = tabSkin
+        DockPanel1.Theme.Skin.DockPaneStripSkin = tabSkin
 
         DockPanel1.DocumentStyle = DocumentStyle.DockingWindow
         DockPanel1.DefaultFloatWindowSize = New Size(400, 400)

@@ -54,6 +54,15 @@ Public Class Settings
         Return expertMode
     End Function
 
+    ''' <summary>
+    ''' The connection the connect dialog made last (GeneralComm.LastConnection); before any, none
+    ''' to lastIP.
+    ''' </summary>
+    Public Function GetLastConnection() As ConnectionDetails
+        If LastConnection IsNot Nothing Then Return LastConnection
+        Return New ConnectionDetails(GeneralComm.CommunicationMethods.No_Communication, lastIP, 50000, 1)
+    End Function
+
     Public Shared Sub Save(ByVal settingsFileName As String)
         InitSingleton()
         ' Serialization of the singelton

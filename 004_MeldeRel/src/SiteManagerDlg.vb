@@ -6,9 +6,9 @@ Public Class SiteManagerDlg
     Private COLOR_DEVICE_LED_OFF As Color = Color.FromArgb(208, 208, 200)
     Private COLOR_DEVICE_LED_ON As Color = Color.FromArgb(255, 255, 0)
 
-    Public selectedDevice As DeviceDetail = Nothing
+    Public selectedDevice As GeneralComm.DeviceDetail = Nothing
     Private deviceAddresses() As String = Nothing
-    Private devices() As DeviceDetail = Nothing
+    Private devices() As GeneralComm.DeviceDetail = Nothing
     Private _siteOverview As New SiteOverview
 
     Private Class DeviceStatus
@@ -73,9 +73,9 @@ Public Class SiteManagerDlg
         ' devices must already be an array, possibly empty, because its Length is read before the
         ' resize. The four entries are appended after the existing n.
         ReDim Preserve devices(n + num - 1)
-        Dim batya As DeviceDetail
+        Dim batya As GeneralComm.DeviceDetail
         For i As Integer = 0 To num - 1
-            batya = New DeviceDetail()
+            batya = New GeneralComm.DeviceDetail()
             batya.name = "Fictive device #" + (i + 1).ToString
             batya.ip = "192.168.254." + i.ToString
             batya.motherboard = 1

@@ -228,7 +228,7 @@ Partial Public Class frmMain
     Public WriteMacroScriptValidationFlag As Boolean
     Public WriteMacroScriptErrorMessage As String
 
-    Public currentConn As GeneralComm.Connections
+    Public currentConn As New GeneralComm.Connections
     ''' <summary>
     ''' Both StringBuilders start as Nothing and need New before Append or ToString can be called.
     ''' </summary>

@@ -162,7 +162,8 @@ namespace kUpload
         {
             currentConnection = connection;
             kUploadBase.SetConnection(connection);
-            // A handler is added on every call, so calling this twice delivers each event twice.
+            // The handler is removed first, so calling this again (on a reconnect) delivers each event once.
+            kUploadBase.e_eventHasOcurred -= new KUploadBase.KUploadBase.eventHasOcurredHandler(kUploadBase_e_eventHasOcurred);
             kUploadBase.e_eventHasOcurred += new KUploadBase.KUploadBase.eventHasOcurredHandler(kUploadBase_e_eventHasOcurred);
         }
 

@@ -56,7 +56,7 @@ namespace DockTheme
             public DockPaneCaptionBase CreateDockPaneCaption(DockPane pane) { return new PaneCaption(pane, skin); }
             public DockPaneStripBase CreateDockPaneStrip(DockPane pane) { return new PaneStrip(pane, skin); }
             public AutoHideStripBase CreateAutoHideStrip(DockPanel panel) { return new AutoHideStrip(panel, skin); }
-            public DockPanel.AutoHideWindowControl CreateAutoHideWindow(DockPanel panel) { return new DockPanel.AutoHideWindowControl(panel); }
+            public DockPanel.AutoHideWindowControl CreateAutoHideWindow(DockPanel panel) { return new AutoHideWindow(panel); }
             public DockWindow CreateDockWindow(DockPanel dockPanel, DockState dockState) { return new Window(dockPanel, dockState); }
             public DockPane.SplitterControlBase CreateSplitterControl(DockPane pane) { return new DockPane.SplitterControlBase(pane); }
             public SplitterBase CreateSplitterControl(ISplitterHost host) { return new WindowSplitter(host); }
@@ -71,10 +71,28 @@ namespace DockTheme
             public Window(DockPanel dockPanel, DockState dockState) : base(dockPanel, dockState) { }
         }
 
+        /// <summary>The window an auto-hidden pane slides out in, with its splitter on the inner side.</summary>
+        class AutoHideWindow : DockPanel.AutoHideWindowControl
+        {
+            public AutoHideWindow(DockPanel dockPanel) : base(dockPanel) { }
+
+            protected override void OnLayout(LayoutEventArgs levent)
+            {
+                m_splitter.Dock = DockState == DockState.DockLeftAutoHide ? DockStyle.Right
+                                : DockState == DockState.DockRightAutoHide ? DockStyle.Left
+                                : DockState == DockState.DockTopAutoHide ? DockStyle.Bottom : DockStyle.Top;
+                Rectangle shown = DisplayingRectangle;
+                foreach (Control c in Controls)
+                    if (c is DockPane)
+                        c.Bounds = c == ActivePane ? shown : new Rectangle(-shown.Width, shown.Y, shown.Width, shown.Height);
+                base.OnLayout(levent);
+            }
+        }
+
         /// <summary>Title bar of a tool window pane, with a close and an auto-hide button.</summary>
         class PaneCaption : DockPaneCaptionBase
         {
-            private readonly Button close = new Button { Text = "x" }, autoHide = new Button { Text = "_" };
+            private readonly Button close = new Button { Text = "x" }, autoHide = new Button { Text = "-" };
 
             private readonly DockPanelSkin skin;
 

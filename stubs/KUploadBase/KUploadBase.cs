@@ -260,13 +260,15 @@ namespace KUploadBase
 
             if (ans.Contains("ERR"))
             {
-                if (ans.Contains("09"))
+                // "ERR 009": the unit already holds this file; "ERR 002": it does not take it.
+                string error = ans.Substring(ans.IndexOf("ERR")).Trim();
+                if (error.Contains("09"))
                 {
                     Utils.writeToLogFile("SAME CRC");
                     eventHasOcurred(EVENT_STATUS.OPARATION, "Same CRC");
                     return true;
                 }
-                fail(ans.Contains("02") ? "This file is not supported" : ans.Trim());
+                fail(error.Contains("02") ? "This file is not supported" : error);
                 return false;
             }
             if (!ans.Contains("READY"))

@@ -8,6 +8,11 @@ namespace KCommDialogs.Properties {
             this.SettingsLoaded += (sender, e) => {
                 if (string.IsNullOrEmpty(udpAddress)) udpAddress = factoryAddress;
             };
+            // Mono saves a setting still at its default as empty: assign each value before saving.
+            this.SettingsSaving += (sender, e) => {
+                foreach (global::System.Configuration.SettingsPropertyValue value in this.PropertyValues)
+                    value.PropertyValue = value.PropertyValue;
+            };
         }
     }
 }
