@@ -261,8 +261,9 @@ Partial Public Class ActionEditor
     Private Sub pnlButtonStatus_EnabledChanged(ByVal sender As Object, ByVal e As EventArgs) Handles pnlButtonStatus.EnabledChanged
         If pnlButtonStatus.Enabled Then
             ' The button-state combo is only enabled for KScript controllers. The state action
-            ' combo is enabled for every protocol.
-            If Me.ActiveMasterController.ControlDevice.Protocol = ControlDevice.DeviceProtocol.KScript Then
+            ' combo is enabled for every protocol. Under Mono a closing dialog re-enables the main
+            ' window, and so this panel, before any project is open.
+            If Me.ActiveMasterController IsNot Nothing AndAlso Me.ActiveMasterController.ControlDevice.Protocol = ControlDevice.DeviceProtocol.KScript Then
                 cmbButtonState.IsEnabled = True
             End If
             nudStateAction.IsEnabled = True

@@ -144,7 +144,7 @@ Public Class Settings
     Public Class WindowSettings
         Public _state As FormWindowState
         Public _location As Point
-        Public _size As Size
+        Public _size As Size = New Size(1001, 761) ' MainForm's own size until one is saved
         ''' <summary>
         ''' Clamps negative values to zero, e.g. X = -8 becomes 0. Large values are left as they
         ''' are, and a size can end up 0 x 0.

@@ -66,6 +66,7 @@ namespace DockTheme
             public DockOutlineBase CreateDockOutline() { return new Outline(); }
         }
 
+        /// <summary>A docked window as the library lays it out (its own constructor is not public).</summary>
         class Window : DockWindow
         {
             public Window(DockPanel dockPanel, DockState dockState) : base(dockPanel, dockState) { }
