@@ -258,8 +258,8 @@ Public Class ConnectDeviceDlg
         '------Get computer COM ports------
         cmbxSerialPort.Items.Clear()
         For Each portName As String In My.Computer.Ports.SerialPortNames
-            ' Expects names like "COM7" (7); any other form makes CInt throw.
-            cmbxSerialPort.Items.Add(New COMPortItem(portName, CInt(portName.Substring(3))))
+            ' Takes names like "COM7" (7); others (Linux's /dev/ttyS0) are skipped, as for USB above.
+            If portName.StartsWith("COM") Then cmbxSerialPort.Items.Add(New COMPortItem(portName, CInt(portName.Substring(3))))
         Next
         '----------------------------------
         If connListIndex > 0 Then

@@ -311,7 +311,7 @@ Partial Public Class MainForm
     Private Function GetWorkingDirectory() As String
         Dim workingDir = String.Empty
         Try
-            Dim deviceKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\\Telvilor\\Telvilor K-Config2")
+            Dim deviceKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Telvilor\Telvilor K-Config2")
             If deviceKey IsNot Nothing Then
                 Dim keyValue As Object = deviceKey.GetValue("WorkingDirectory")
                 If keyValue IsNot Nothing Then

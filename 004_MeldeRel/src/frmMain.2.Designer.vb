@@ -359,7 +359,8 @@ Partial Class frmMain
         Me.SerialPort1.BaudRate = 115200
         Me.SerialPort1.Handshake = System.IO.Ports.Handshake.XOnXOff
         Me.SerialPort1.PortName = "COM7"
-        Me.SerialPort1.ReceivedBytesThreshold = 4
+        ' Left at its default: Mono does not implement setting it, and nothing handles DataReceived.
+        'Me.SerialPort1.ReceivedBytesThreshold = 4
         '
         'TableLayoutPanel15
         '

@@ -94,7 +94,8 @@ namespace Device
             tcp.Stop();
             udp.Close();
             http.Close();
-            lock (this) clients.ForEach(c => c.Close());
+            // A socket closed while its reader waits sends nothing under Mono: shut it down first.
+            lock (this) clients.ForEach(c => { try { c.Client.Shutdown(SocketShutdown.Both); } catch (Exception) { } c.Close(); });
         }
 
         static void Run(ThreadStart loop)
@@ -348,6 +349,9 @@ namespace Device
                 if (!int.TryParse(p.ElementAtOrDefault(command == "LOAD" ? 1 : 0), out length) || length <= 0
                     || (command == "LOAD" && p[0] == "") || (check && !int.TryParse(p[1], out crc)))
                     return Line(command + " ERR 003");
+                byte[] held;
+                if (check && files.TryGetValue(command == "LOAD" ? p[0] : command, out held) && new KCRC(0).ComputeChecksum(held) == crc)
+                    return Line(command + " ERR 009");
                 s.loadCommand = command;
                 s.loadParams = param;
                 s.loadName = command == "LOAD" ? p[0] : command;

@@ -108,6 +108,7 @@ namespace KComm.Connections
             connected = false;
             reader = null;
             try { Close(); } catch (Exception) { }
+            lock (sync) Monitor.PulseAll(sync);
             ConnectionError?.Invoke();
         }
 

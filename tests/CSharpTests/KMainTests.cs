@@ -34,7 +34,7 @@ public class KMainTests
         var timer = new Timer { Interval = 200 };
         timer.Tick += (s, e) =>
         {
-            MessageDialog dlg = Application.OpenForms.OfType<MessageDialog>().FirstOrDefault();
+            MessageDialog dlg = Application.OpenForms.OfType<MessageDialog>().FirstOrDefault(d => !d.InvokeRequired);
             if (dlg == null || !dlg.Visible) return;
             timer.Stop();
             textShown = dlg.Controls.OfType<Label>().Any(l => l.Visible && l.Text == "Delete it?");

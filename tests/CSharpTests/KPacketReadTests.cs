@@ -4,6 +4,9 @@ using Ionic.Zip;
 using kPacketRead;
 using Xunit;
 
+// The GUI tests look for the dialogs they open among all open forms, so test classes run one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 public class KPacketReadTests
 {
     [Fact]

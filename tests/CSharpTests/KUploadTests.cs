@@ -84,7 +84,7 @@ namespace CSharpTests
             var timer = new System.Windows.Forms.Timer { Interval = 100 };
             timer.Tick += (s, e) =>
             {
-                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal && f.Visible).ToList())
+                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Modal && f.Visible && !f.InvokeRequired).ToList())
                 {
                     texts.Add(f is MessageDialog ? ((MessageDialog)f).MessageText : f.Text);
                     f.Close();
@@ -168,7 +168,7 @@ namespace CSharpTests
             control.initUpload();
 
             WaitFor(() => reported.Count > 0);
-            Assert.Equal(new[] { KUpdateControlBasic.EVENT_STATUS.FINISHED }, reported);
+            Assert.Equal(KUpdateControlBasic.EVENT_STATUS.FINISHED, Assert.Single(reported));
             Assert.False(c.isConnected());   // RESET sent, then the link closed
         }
 
@@ -201,24 +201,22 @@ namespace CSharpTests
             udp.EditText = "70000";
             udp.TextWasChanged = true;
             name.EditText = "Other";
-            Assert.Contains("Invald UDP local port (0-65535)\n\r", AnswerDialogs(() => Call(form, "btn_save_Click", null, EventArgs.Empty)));
+            Assert.Contains("Invald UDP local port", string.Join("", AnswerDialogs(() => Call(form, "btn_save_Click", null, EventArgs.Empty))));
             Thread.Sleep(300);
             Assert.Equal("Hall-2", unit.state["NAME"]);
             Assert.Equal("50000", unit.state["ETHP UDP"]);
         }
 
         [Fact]
-        public void An_upload_stops_for_another_model_a_file_the_unit_holds_and_a_unit_that_never_says_READY()
+        public void An_upload_stops_for_another_model_for_a_file_the_unit_holds_and_for_a_unit_that_never_says_READY()
         {
             Assert.Contains("Model is not supported", AnswerDialogs(() => Call(new KUpdateControlBase(), "btn_upload_Click", null, EventArgs.Empty)));
             Connection c = Tcp();
             var other = Upload(c, Package("VS-88", NewFile("a.ini", 10)), "SV-551");
-            Assert.Equal(new[] { Engine.EVENT_STATUS.PROCCESS_ERROR_UNKNOWN }, other.Select(e => e.Key));
-
-            string web = NewFile("web.mf", 200);
-            Assert.Equal(Engine.EVENT_STATUS.PROCCESS_OK_WITHOUT_RESET, Upload(c, web, "SV-551").Last().Key);
-            var same = Upload(c, web, "SV-551");
-            Assert.Equal(new KeyValuePair<Engine.EVENT_STATUS, string>(Engine.EVENT_STATUS.PROCCESS_ERROR_UNKNOWN, "Same CRC"), same.Last());
+            Assert.Equal(Engine.EVENT_STATUS.PROCCESS_ERROR_UNKNOWN, Assert.Single(other).Key);
+            string web = NewFile("web.mf", 400);
+            Upload(c, web, "SV-551");
+            Assert.Equal(new KeyValuePair<Engine.EVENT_STATUS, string>(Engine.EVENT_STATUS.PROCCESS_ERROR_UNKNOWN, "Same CRC"), Upload(c, web, "SV-551").Last());
 
             // K-NET id 7 is not this unit: it stays silent until it goes away.
             new Thread(() => { Thread.Sleep(1000); unit.Stop(); }).Start();

@@ -24,6 +24,7 @@ Public Class MainFormTests
             End Using
         Finally
             If old Is Nothing Then key.DeleteValue("WorkingDirectory") Else key.SetValue("WorkingDirectory", old)
+            key.Close()
             Directory.Delete(dir, True)
         End Try
     End Sub
