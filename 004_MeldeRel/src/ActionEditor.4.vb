@@ -75,6 +75,7 @@ Partial Public Class ActionEditor
                 Dim newAction As New SwitcherAction
                 Dim selectedButton As KeypadButton = CBSwitcherCmds.SelectedItem
                 newAction.CommandID = selectedButton.Index
+                newAction.DeviceID = selectedButton.DeviceId
                 _activeAction = New SwitcherAction(newAction)
             Case ScriptActionType.Timer
                 Dim newAction As New TimerAction

@@ -844,7 +844,7 @@ Public Class CommSocket
             If noOfbytesforlastBuffer > 0 Then
                 tf = 1
             End If
-            For pt As Integer = 0 To noOfBuffers + tf Step 1
+            For pt As Integer = 0 To noOfBuffers + tf - 1 Step 1
                 ' From this pass on, the packet shrinks to remainder + 6 bytes. A 20-byte
                 ' remainder is sent as 26 bytes with dataLen 22.
                 If pt = noOfBuffers Then
@@ -1097,7 +1097,7 @@ gotCOmplete:
             ' so it keeps polling the socket the whole time.
             newSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, True)
 
-            newEndPoint = New IPEndPoint(System.Net.IPAddress.Parse("255.255.255.255"), 50000)
+            newEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(My.Settings.DiscoveryAddress), 50000)
 
             len = newSocket.SendTo(discoveryString, 0, discoveryString.Length, SocketFlags.None, newEndPoint)
 
@@ -1177,7 +1177,7 @@ gotCOmplete:
             newSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, True)
 
             ' This variant broadcasts to port 2243, while UDPDiscoverDevicesSync uses 50000.
-            newEndPoint = New IPEndPoint(System.Net.IPAddress.Parse("255.255.255.255"), 2243)
+            newEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(My.Settings.DiscoveryAddress), 2243)
 
             len = newSocket.SendTo(discoveryString, 0, discoveryString.Length, SocketFlags.None, newEndPoint)
 

@@ -311,7 +311,7 @@ Public Class ConnectDeviceDlg
 
     Private Sub btnFactoryDefaultAddress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFactoryDefaultAddress.Click
         ' Factory address and port of the device; Ethernet port is always 50000.
-        iptxtAddress.IPaddress = "192.168.1.39"
+        iptxtAddress.IPaddress = My.Settings.FactoryAddress
         portTxt.Text = (50000).ToString()
     End Sub
 

@@ -96,11 +96,11 @@ Module ConnectionMethods
     ''' 1,1". A negative value skips that button.
     ''' </summary>
     Sub SetRC3TBU(ByVal tempConnection As Connection, ByVal switch1 As Integer, ByVal switch2 As Integer, ByVal switch3 As Integer)
-        Dim CMD1 As String = "#MAP-BTN 1," & (switch1 + 1).ToString
+        Dim CMD1 As String = "#MAP-BTN 1," & (switch1 + 1).ToString & vbCr
 
-        Dim CMD2 As String = "#MAP-BTN 2," & (switch2 + 1).ToString
+        Dim CMD2 As String = "#MAP-BTN 2," & (switch2 + 1).ToString & vbCr
 
-        Dim CMD3 As String = "#MAP-BTN 3," & (switch3 + 1).ToString
+        Dim CMD3 As String = "#MAP-BTN 3," & (switch3 + 1).ToString & vbCr
 
         Dim reply As String
         Try
@@ -219,7 +219,7 @@ Module ConnectionMethods
                 progressBar1.Increment(1)
             End If
 
-            If Not DownloadFile("http:\\" & ip.Trim & "/projectFile.kpr", GLTelvilorFilesFolder) Then
+            If Not DownloadFile("http://" & ip.Trim & "/projectFile.kpr", GLTelvilorFilesFolder) Then
                 KMain.MessageDialog.ShowDialog("Failed on reading configuration file from device : file corrupted or no file is loaded.", False)
                 Return String.Empty
             End If
@@ -643,7 +643,7 @@ Module ConnectionMethods
 
             Dim filepath As String
             For Each filepath In Directory.GetFiles(WebAccess)
-                filelist.Add(filepath)
+                filelist.Add(WebAccess & "\" & Path.GetFileName(filepath))
             Next
         End If
 

@@ -386,7 +386,7 @@ Public Class DeviceDetail
 
                     Case cmdET
                         result = receivedMsg.Split(CChar(" "))
-                        newDevice.port = result(1)
+                        newDevice.port = result(1).Trim()
 
                     Case cmdDNScfg
                         result = receivedMsg.Split(CChar(" "))

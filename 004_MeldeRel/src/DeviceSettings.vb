@@ -896,7 +896,7 @@ Public Class DeviceSettings
             EndPt = New Net.IPEndPoint(Net.IPAddress.Parse(IpTextBoxDateServer.IPaddress), 123)
         Else
 
-            Dim ipEntry As System.Net.IPHostEntry = Net.Dns.GetHostEntry("pool.ntp.org")
+            Dim ipEntry As System.Net.IPHostEntry = Net.Dns.GetHostEntry(My.Settings.TimeServer)
 
             Dim ipHostName() As Net.IPAddress = ipEntry.AddressList
 

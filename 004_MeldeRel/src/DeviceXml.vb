@@ -538,7 +538,7 @@ Public Class DeviceXml
 
         ''' <summary>
         ''' Each array is read from a wrapper element named after the field (Buttons, Labels, Knobs,
-        ''' Leds, Frames, CheckBoxes, Sliders). Each wrapper contains elements named after the class
+        ''' Leds, Frames, Checkboxes, Sliders). Each wrapper contains elements named after the class
         ''' (Button, Label, and so on). A missing wrapper leaves the array Nothing rather than
         ''' empty, so callers need a null check before iterating.
         ''' </summary>
@@ -547,6 +547,7 @@ Public Class DeviceXml
         Public Knobs() As Knob                ' Knobs list
         Public Leds() As Led                  ' Leds List
         Public Frames() As Frame              ' Frames
+        <XmlArray("Checkboxes"), XmlArrayItem("Checkbox")> _
         Public CheckBoxes As CheckBox()       ' CheckBoxes (Flash, Lamp etc.)
         Public Sliders As Slider()            ' Sliders
     End Class

@@ -52,10 +52,13 @@ Public Class DriversTreeDlg
         SetTreeView(treeDrivers, selected, showAll, level, showIR, showSerial)
         If expandAll Then treeDrivers.ExpandAll()
         btnOK.Enabled = treeDrivers.SelectedNode IsNot Nothing AndAlso treeDrivers.SelectedNode.Tag IsNot Nothing
-        Dim result As DialogResult = MyBase.ShowDialog()
-        If result = DialogResult.OK Then _selectedDriver = GetSelectedDriverTreeNode(treeDrivers)
-        Return result
+        Return MyBase.ShowDialog()
     End Function
+
+    ' Read while closing: under Mono the tree has lost its selection once ShowDialog returns.
+    Private Sub DriversTreeDlg_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If DialogResult = DialogResult.OK Then _selectedDriver = GetSelectedDriverTreeNode(treeDrivers)
+    End Sub
 
     Public Function GetSelectedDriver() As DriverTreeNode
         Return _selectedDriver
@@ -65,6 +68,9 @@ Public Class DriversTreeDlg
                            ByVal showIR As Boolean, ByVal showSerial As Boolean)
         tree.BeginUpdate()
         tree.Nodes.Clear()
+        ' Selected after the loops: the AfterSelect handlers read the library, and GetRevisions sorts the
+        ' list being walked here.
+        Dim toSelect As TreeNode = Nothing
         For Each ven As Vendor In Drivers.GetInstance().GetVendors()
             If Not showAll AndAlso Not ven.HasCommandsOfType(showIR, showSerial) Then Continue For
             Dim venNode As TreeNode = tree.Nodes.Add(ven.Name)
@@ -79,12 +85,13 @@ Public Class DriversTreeDlg
                     revNode.Tag = New DriverTreeNode(ven.Name, dev.Name, rev.Name)
                     If selected IsNot Nothing AndAlso selected.strVendor = ven.Name AndAlso selected.strDevice = dev.Name AndAlso
                        selected.strRevision = rev.Name Then
-                        tree.SelectedNode = revNode
+                        toSelect = revNode
                     End If
                 Next
             Next
         Next
         tree.EndUpdate()
+        If toSelect IsNot Nothing Then tree.SelectedNode = toSelect
         If tree.SelectedNode IsNot Nothing Then tree.SelectedNode.EnsureVisible()
     End Sub
 

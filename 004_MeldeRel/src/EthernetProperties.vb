@@ -55,6 +55,9 @@ Public Class EthernetProperties
         Me.Protocol = protocol
     End Sub
 #End Region
+    Public Overrides Function ToString() As String
+        Return IpAddress.ToString() & ":" & PortNumber
+    End Function
     Public Function Clone() As Object Implements System.ICloneable.Clone
         Dim ret As EthernetProperties = New EthernetProperties()
         ret.Protocol = Me.Protocol

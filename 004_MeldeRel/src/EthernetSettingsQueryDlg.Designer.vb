@@ -183,7 +183,7 @@ Partial Class EthernetSettingsQueryDlg
         'cmbProtocol
         '
         Me.cmbProtocol.FormattingEnabled = True
-        Me.cmbProtocol.Items.AddRange(New Object() {"Undefined", "UDP", "TCP"})
+        Me.cmbProtocol.Items.AddRange(New Object() {"Undefined", "TCP", "UDP"})
         Me.cmbProtocol.Location = New System.Drawing.Point(91, 38)
         Me.cmbProtocol.Name = "cmbProtocol"
         Me.cmbProtocol.Size = New System.Drawing.Size(121, 21)

@@ -6,8 +6,8 @@ Public Class EthernetSettingsQueryDlg : Inherits KMain.KDialog
     Dim _currentPort As EthernetPort
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        ' Combo index is one above the enum value, so "Undefined" (item 0) maps to -1, "UDP" to 0
-        ' and "TCP" to 1.
+        ' Combo index is one above the enum value, so "Undefined" (item 0) maps to -1, "TCP" to 0
+        ' and "UDP" to 1.
         _currentPort.Properties.Protocol = CType(cmbProtocol.SelectedIndex - 1, EthernetProtocol)
         _currentPort.Properties.IpAddress = New IPAddress(iptxtAddress.IPaddress)
         _currentPort.Properties.PortNumber = CUInt(nudPort.Value)

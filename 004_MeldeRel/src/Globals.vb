@@ -225,7 +225,8 @@ Public Module Globals
     ''' </summary>
     Public Function GetDevicesFileList(ByVal workingDirectory As String) As List(Of String)
         If (IO.Directory.Exists(GetDevicesDirectory(workingDirectory)) = False) Then Return New List(Of String)
-        Return New List(Of String)(IO.Directory.GetFiles(GetDevicesDirectory(workingDirectory), "*.xml", IO.SearchOption.TopDirectoryOnly))
+        ' Built as GetDevicePath does, so callers can cut the name after the last "\" on Linux too.
+        Return New List(Of String)(IO.Directory.GetFiles(GetDevicesDirectory(workingDirectory), "*.xml", IO.SearchOption.TopDirectoryOnly).Select(Function(f) GetDevicesDirectory(workingDirectory) & "\" & IO.Path.GetFileName(f)))
     End Function
 
     Public Function FormatString(ByVal s As String) As String

@@ -439,9 +439,9 @@ Partial Public Class MainForm
         ' With no active master, nothing is written, not even driversTree.xml.
         If _activeMasterController Is Nothing Then Return
         Dim driversInUse As Dictionary(Of String, DriverManager.Revision) = GetDriversInUse()
-        ' Keys are driver file paths. Drivers whose file is missing on disk are skipped without
-        ' notice.
-        For Each driverInUse As String In From _driverInUse In driversInUse Where File.Exists(_driverInUse.Key) Select _driverInUse.Key
+        ' Keys are Manufacturer_Model_Revision names. Drivers missing from the driver store are
+        ' skipped without notice.
+        For Each driverInUse As String In From _driverInUse In driversInUse Where _driverInUse.Value IsNot Nothing Select _driverInUse.Key
             SaveDriverInUseForCurConfiguration(driverInUse, driversInUse(driverInUse), fileName)
         Next
         ''copy the driversTree.xml file to the kcs folder

@@ -365,10 +365,10 @@ Partial Public Class MainForm
         Dim mainCFGName As String
         Dim GLDir As String
         GLDir = mainDirectory
-        ' mainCFGName is the file name between the last "\" and the last ".", so
+        ' mainCFGName is the file name without folder and extension, so
         ' "C:\Projects\Room.kpr" gives "Room". It is the fallback name of the .cfg inside the
         ' archive and the name shown in the title bar.
-        mainCFGName = filename.Substring(filename.LastIndexOf("\") + 1, filename.LastIndexOf(".") - filename.LastIndexOf("\") - 1)
+        mainCFGName = Path.GetFileNameWithoutExtension(filename)
         Dim tempFolder As String = GLDir & "\TelvilorTempFolder"
         SimpleUnzip.UnzipDirectory(filename, tempFolder)
         Try
@@ -446,7 +446,7 @@ Partial Public Class MainForm
     Private Function CheckDriversExist() As Boolean
         'check the current configuration for drivers used in output ports.
         Dim DriverList = (From x In GetDriversInUse() Select x.Key).ToList()
-        Dim DriversInProject = (From curVendor In Drivers.GetInstance.Vendors From curDriver In curVendor.Devices Select (curVendor.Name + "_" + curDriver.Name)).Distinct().ToList()
+        Dim DriversInProject = (From curVendor In Drivers.GetInstance.Vendors From curDriver In curVendor.Devices From curRevision In curDriver.Revisions Select (curVendor.Name + "_" + curDriver.Name + "_" + curRevision.Name)).Distinct().ToList()
         Dim MissingDrivers = (From curDriver In DriverList Where Not DriversInProject.Contains(curDriver)).ToList()
 
         If MissingDrivers.Count = 1 Then
@@ -586,6 +586,13 @@ Partial Public Class MainForm
             kToolStripButtonConnect.Text = "Disconnect"
             connectToolStripMenuItem.Text = "Disconnect"
             lblConnection.Text = "Online"
+            ' As a connect does: the write's finish disconnected, which disabled them.
+            WriteConfigurationToolStripMenuItem.Enabled = True
+            ReadConfigurationToolStripMenuItem.Enabled = TypeOf (currentConnection) Is ConnectionUDP
+            ClearConfigurationToolStripMenuItem.Enabled = True
+            LoadFileToDeviceToolStripMenuItem.Enabled = True
+            firmwareUpgradeToolStripMenuItem.Enabled = True
+            SettingsToolStripMenuItem.Enabled = True
 
         End If
 
@@ -705,7 +712,7 @@ Partial Public Class MainForm
             currentProjectFile = filePath
             ' The .cfg inside the archive takes the chosen file name, which is the same name
             ' LoadKPR falls back to when reading it back.
-            project_name = sd.FileName.Substring(sd.FileName.LastIndexOf("\") + 1, sd.FileName.LastIndexOf(".") - sd.FileName.LastIndexOf("\") - 1)
+            project_name = Path.GetFileNameWithoutExtension(sd.FileName)
 
             Me.Text = "Telvilor K-Config" & " - " + project_name
             ' The project is staged in a folder next to the target, named after it without the

@@ -28,11 +28,9 @@ Partial Public Class MainForm
             Return
         End If
         currentProjectFile = projectName
-        ' Takes the name after the last backslash through its dot, so appending "cfg" swaps the
-        ' extension. Example: "C:\p\demo.kpr" has "\" at 4 and "." at 9, so Substring(5, 5) gives
-        ' "demo." and the config becomes "demo.cfg". A path with no dot gives a negative length
-        ' and Substring throws.
-        Dim projectNameTmp = projectName.Substring(projectName.LastIndexOf("\") + 1, projectName.LastIndexOf(".") - projectName.LastIndexOf("\"))
+        ' Takes the file name through its dot, so appending "cfg" swaps the extension. Example:
+        ' "C:\p\demo.kpr" gives "demo." and the config becomes "demo.cfg".
+        Dim projectNameTmp = Path.GetFileNameWithoutExtension(projectName) & "."
         Dim zipTempPath, zipPath As String
         ' The project path without its extension is used as a scratch folder. It is filled, zipped
         ' into the ".kpr" beside it, then deleted.
@@ -125,10 +123,7 @@ Partial Public Class MainForm
                         ' file is reported by the inner Catch and skipped, and the loop goes on to
                         ' the next file.
                         Dim contDev = New ControlDevice(deviceFile)
-                        ' Files picked together in one dialog share a folder. So the
-                        ' last-backslash index taken from dlg.FileName also marks where the file
-                        ' name starts in every deviceFile.
-                        deviceNewTmpPath = deviceFile.Substring(dlg.FileName.LastIndexOf("\") + 1)
+                        deviceNewTmpPath = Path.GetFileName(deviceFile)
                         deviceNewPath = devicesPath & deviceNewTmpPath
 
                         If File.Exists(deviceNewPath) Then

@@ -273,7 +273,7 @@ Partial Public Class ManageDriversDlg
         ' Tag holds the selected query while QueryDetails is shown.
         Me.Tag = SelectedQuery
 
-        QueryDetails.ShowDialog()
+        QueryDetails.ShowDialog(Me)
     End Sub
 
     Private Sub lstTables_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstTables.SelectedIndexChanged

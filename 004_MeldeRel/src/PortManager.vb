@@ -758,6 +758,7 @@ Public Class PortManager
                                    ByVal newdriver As DriverManager.DriverTreeNode)
         Try
             Dim replacedsome As Boolean = False
+            If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New PdfFontResolver
 
             Dim fontRegular As New PdfSharp.Drawing.XFont("Arial", 8, PdfSharp.Drawing.XFontStyle.Regular)
             Dim fontBold As New PdfSharp.Drawing.XFont("Arial", 8, PdfSharp.Drawing.XFontStyle.Bold)
@@ -860,8 +861,8 @@ Public Class PortManager
             ' earlier log there.
             Dim fileName As String = "AVResourceExcahngeLog.pdf"
             document.Save(fileName)
-            ' Opens the log with the program registered for PDF files.
-            System.Diagnostics.Process.Start(fileName)
+            ' Opens the log with the program registered for PDF files (Mono opens no document itself).
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then System.Diagnostics.Process.Start("xdg-open", fileName) Else System.Diagnostics.Process.Start(fileName)
         Catch ex As System.Exception
             KMain.ErrorDialog.ShowDialog(Me, "Failed creating transfer log pdf: " & ex.Message, True)
         End Try

@@ -639,6 +639,9 @@ Public Class ProjectNavigator
             Me.ContextMenuStripTreePlace.Tag = tn.Tag
             Me.ContextMenuStripTreePlace.Show(Me.tvSiteByLocation, e.Location)
 
+        ElseIf TypeOf (tn.Tag) Is ProjectTreeDevice Then
+            Me.ContextMenuStripTreeDevice.Tag = tn.Tag
+            Me.ContextMenuStripTreeDevice.Show(Me.tvSiteByLocation, e.Location)
         End If
 
     End Sub
@@ -662,7 +665,7 @@ Public Class ProjectNavigator
                 ' A device is removed by clearing its port's driver and description.
                 ' PopulateProjectTreeView only creates device nodes for ports with a non-empty
                 ' description.
-                If (projectTNode.ToString = p.ToString(True)) Then
+                If (projectTNode.ToString = p.ToString(False)) Then
                     p.DriverTreeNode = Nothing
                     p.Description = ""
                 End If
@@ -1093,9 +1096,9 @@ Public Class ProjectNavigator
             Dim tn As ProjectTreeItem = device.Parent
             'Update desc in port
             For Each p In tn.ControlModule.Ports
-                ' The new name is also copied to the port whose ToString(True) matches the device,
+                ' The new name is also copied to the port whose ToString(False) matches the device,
                 ' so it survives a tree rebuild.
-                If device.ToString = p.ToString(True) Then
+                If device.ToString = p.ToString(False) Then
                     p.Description = name
                 End If
             Next

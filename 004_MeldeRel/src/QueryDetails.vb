@@ -17,7 +17,7 @@ Public Class QueryDetails
         rbnFormatHex.Checked = False
         rbnFormatString.Checked = False
 
-        Dim foobao As Query = ManageDriversDlg.Tag
+        Dim foobao As Query = Owner.Tag
 
         ' currentQuery must be set before LoadQuery, because RefreshData reads
         ' currentQuery.QueryFormat to decide what cmbxEndianType lists.

@@ -157,6 +157,8 @@ Public Class Triggers
         BtnUpTrigger.Enabled = False
         BtnDownTrigger.Enabled = False
         btnAddTrigger.Enabled = False
+        ' Mono raises AfterSelect while InitConfiguredTriggers clears the tree, also with no master.
+        If ActiveMasterController Is Nothing Then Return
 
         Dim hasSchedule As Boolean
         hasSchedule = ActiveMasterController.ControlDevice.HasScheduling

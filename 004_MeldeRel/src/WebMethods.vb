@@ -130,7 +130,8 @@ Public Sub GenerateTelvilorConfFileForGlobalLogic(ByRef TelvilorConfForGL As Str
     Dim telvilorConfStr As New StringBuilder
     Dim MasterStr = vbCrLf & "[Master_Settings:1]" & vbCrLf
     MasterStr &= "Model Name=" & ActiveMasterController.ControlDevice.Model.Trim() & vbCrLf
-    MasterStr &= "IP Address=" & ActiveMasterController.MasterIP.Trim().Replace("..", ".0.") & vbCrLf
+    ' Twice: MasterIP drops zero octets, and two in a row ("127...1") need two passes.
+    MasterStr &= "IP Address=" & ActiveMasterController.MasterIP.Trim().Replace("..", ".0.").Replace("..", ".0.") & vbCrLf
     MasterStr &= "Port=" & ActiveMasterController.MasterPort.Trim() & vbCrLf
     MasterStr &= "Description=" & ActiveMasterController.Description & vbCrLf
     MasterStr &= "ConfigurationfilePath=" & workingDirectory & "\Devices\" & ActiveMasterController.ControlDevice.FileName & vbCrLf
@@ -269,7 +270,7 @@ Public Sub GenerateTelvilorConfFileForGlobalLogic(ByRef TelvilorConfForGL As Str
     'Delivery Requirement - 12321
     If Not System.IO.File.Exists(ActiveMasterController.DeviceWebSettings.LogoFileName) Then
         Dim s As New MemoryStream()
-        My.Resources.header_1.Save(GLTelvilorFilesFolder & "TelvilorLogo.png")
+        My.Resources.header_1.Save((GLTelvilorFilesFolder & "TelvilorLogo.png").Replace("\"c, Path.DirectorySeparatorChar))
         LogoFileName = "LogoFileName=" & GLTelvilorFilesFolder & "TelvilorLogo.png"
     Else
         LogoFileName = "LogoFileName=" & ActiveMasterController.DeviceWebSettings.LogoFileName

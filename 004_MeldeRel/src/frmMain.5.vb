@@ -14,6 +14,20 @@ Partial Public Class frmMain
     ''' </summary>
     Public ConnectionList As New List(Of GeneralComm.Connections)
 
+    ''' <summary>
+    ''' The old dialogs, Drivers and WebGeneral read frmMain's paths from its default instance, which
+    ''' the program makes but does not show, so they are set as it is made: MainForm's drivers file
+    ''' in the working directory MainForm keeps in the registry; the Old name mirrors it.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        mainDirectory = CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Telvilor\Telvilor K-Config2", "WorkingDirectory", ""))
+        defaultDriversFile = "Drivers3.xml"
+        defaultDriversFileName = mainDirectory & "\" & defaultDriversFile
+        defaultDriversFileNameOld = defaultDriversFileName
+        GLTelvilorFilesFolder = mainDirectory & "\GL\TelvilorFiles\"
+    End Sub
+
     Public Property ActiveMasterController() As MasterController
         Get
             Return _activeMasterController
@@ -39,6 +53,8 @@ Partial Public Class frmMain
         LBConfiguredTriggers.Items.Clear()
         _activeTrigger = Nothing
         If ActiveMasterController Is Nothing Then Return
+        ' GPI/O triggers are offered when the master or a module has an ADIO input.
+        BtnADIOTrigger.Visible = ActiveMasterController.HasAdioInput() OrElse ActiveMasterController.ControlModules.Any(Function(cm) cm.HasAdioInput())
         For Each trigger As BasicTrigger In ActiveMasterController.Triggers.Triggers
             LBConfiguredTriggers.Items.Add(trigger)
         Next
@@ -74,7 +90,10 @@ Partial Public Class frmMain
     ''' </summary>
     Public Function ReconnectDevice() As Boolean
         Dim cs As CommSocket = CommSocket.GetInstance()
+        ' The restarted device's port may be gone: CloseCOM then shows no message of its own.
+        wasRestart = True
         cs.CloseCOM()
+        wasRestart = False
         cs.connection._CommunicationMethod = currentConn.ProtocolType
         If currentConn.ProtocolType = GeneralComm.CommunicationMethods.Ethernet_UDP Then
             ' A DHCP change finds the device under a new address (generalSettingsDetails.ip).

@@ -175,7 +175,9 @@ namespace kUpload
         /// <param name="message"> message associated</param>
         void checkForEvents(KUploadBase.KUploadBase.EVENT_STATUS status, string message)
         {
-            if (this.InvokeRequired)
+            // Mono answers InvokeRequired true for a control whose window is gone (dialog closed
+            // during an upload), where BeginInvoke throws; .NET answers false there.
+            if (this.InvokeRequired && this.IsHandleCreated)
             {
                 checkForEventsDelegate eH = new checkForEventsDelegate(checkForEvents);
                 // Events are raised on the upload thread, so they are marshalled to the UI thread;

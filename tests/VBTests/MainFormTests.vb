@@ -2,6 +2,7 @@ Imports System.Reflection
 Imports Microsoft.Win32
 Imports WeifenLuo.WinFormsUI.Docking
 
+<Collection("MeldeRel")>
 Public Class MainFormTests
     ''' <summary>
     ''' MainForm's load path on a temporary working directory (named where MainForm reads it): the
@@ -25,6 +26,8 @@ Public Class MainFormTests
         Finally
             If old Is Nothing Then key.DeleteValue("WorkingDirectory") Else key.SetValue("WorkingDirectory", old)
             key.Close()
+            ' MainForm's load made the directory current.
+            Directory.SetCurrentDirectory(AppContext.BaseDirectory)
             Directory.Delete(dir, True)
         End Try
     End Sub

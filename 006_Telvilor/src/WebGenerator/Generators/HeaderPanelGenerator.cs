@@ -33,7 +33,7 @@ namespace Telvilor.WebGenerator.Generators
                 {
                     // The image is loaded from the configured path only to read its size; a
                     // missing or unreadable file throws here.
-                    Bitmap img = new Bitmap(configuration.WebPageSettings.LogoFile);
+                    Bitmap img = new Bitmap(configuration.WebPageSettings.LogoFile.Replace('\\', System.IO.Path.DirectorySeparatorChar));
                     res = res.Replace("%LOGO_HEIGHT%", img.Height.ToString());
                     res = res.Replace("%LOGO_WIDTH%", img.Width.ToString());
                     // The cover is 40 pixels taller than the logo, so a 60-pixel logo gives a
@@ -43,7 +43,7 @@ namespace Telvilor.WebGenerator.Generators
                 }
                 else // we have a logo from configuration but there is no logo url in ini
                 {
-                    Bitmap img = new Bitmap(configuration.WebPageSettings.LogoFile);
+                    Bitmap img = new Bitmap(configuration.WebPageSettings.LogoFile.Replace('\\', System.IO.Path.DirectorySeparatorChar));
                     res = res.Replace("%LOGO_HEIGHT%", img.Height.ToString());
                     res = res.Replace("%LOGO_WIDTH%", img.Width.ToString());
                     res = res.Replace("%COVER_HEIGHT%", (img.Height + 40).ToString());
