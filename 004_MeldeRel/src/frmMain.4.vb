@@ -134,7 +134,7 @@ Partial Public Class frmMain
         Port.MainDisplay = True
     End Sub
 
-    Private Sub btnConnect_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnConnect_Click(sender As System.Object, e As System.EventArgs) Handles btnConnect.Click
 
         ' The button text selects the mode. RefreshGeneralSettings sets "Retrieve..." for a
         ' non-master module and "Connect..." for the master.
@@ -208,7 +208,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub BtnSetDeviceDetails_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BtnSetDeviceDetails_Click(sender As System.Object, e As System.EventArgs) Handles BtnSetDeviceDetails.Click
 
         Dim url As String
         ' The snapshot must be taken before GUI values are copied in, because every change check

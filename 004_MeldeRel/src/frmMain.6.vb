@@ -298,6 +298,10 @@ Partial Public Class frmMain
         FormatConverterFrm.Show()
     End Sub
 
+    Private Sub UpgradeAppletToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpgradeAppletToolStripMenuItem.Click
+        LoadFWUpgrade.ShowDialog(Me)
+    End Sub
+
     Private Sub ImportForeignDriversToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportForeignDriversToolStripMenuItem.Click
         ImportForeignDriversDlg.ShowDialog(Me)
     End Sub

@@ -1,0 +1,174 @@
+Imports System.Reflection
+Imports MeldeRel
+
+''' <summary>
+''' frmMain's menus, clicked on the program's own frmMain (its default instance, which the old
+''' dialogs read too); the windows they open are answered as a user would.
+''' </summary>
+<Collection("MeldeRel")>
+Public Class FrmMainMenuTests
+    Private Shared ReadOnly Example As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../../004_MeldeRel/example"))
+
+    Public Sub New()
+        ' The file dialogs start here; an earlier test may have removed the current directory, and a
+        ' crowded one (the temp folder) is more than Mono's file list can draw.
+        Directory.SetCurrentDirectory(Example)
+    End Sub
+
+    Private Shared Function DefaultFrmMain() As frmMain
+        Dim forms As Object = GetType(frmMain).Assembly.GetType("MeldeRel.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        ' A fresh one: earlier tests' code may have made and used it.
+        forms.GetType().GetProperty("frmMain").SetValue(forms, Nothing)
+        Return forms.GetType().GetProperty("frmMain").GetValue(forms)
+    End Function
+
+    ''' <summary>A designer control of a form, by its field name.</summary>
+    Private Shared Function Ctl(form As Object, name As String) As Object
+        Return form.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(form)
+    End Function
+
+    Private Shared Function Descendants(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Descendants(x)))
+    End Function
+
+    Private Shared Sub Press(dlg As Form, text As String)
+        Descendants(dlg).OfType(Of Button)().First(Function(b) b.Text = text).PerformClick()
+    End Sub
+
+    ''' <summary>Types a file name into a file dialog and confirms it; an Open dialog goes to the file's folder first.</summary>
+    Private Shared Function ChooseFile(file As String, button As String) As Action(Of Form)
+        Return Sub(dlg)
+                   Dim name = Descendants(dlg).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
+                   For Each part In If(button = "Open", {Path.GetDirectoryName(file), Path.GetFileName(file)}, {file})
+                       name.Text = part
+                       Press(dlg, button)
+                   Next
+               End Sub
+    End Function
+
+    ''' <summary>Runs the job, answering the modal windows it opens in turn; any other one is closed and fails the test.</summary>
+    Private Shared Sub Answering(job As Action, ParamArray answers As Action(Of Form)())
+        Dim queue As New Queue(Of Action(Of Form))(answers)
+        Dim seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim unexpected As New List(Of String)
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not seen.Contains(f))
+                                       If dlg Is Nothing Then Return
+                                       seen.Add(dlg)
+                                       If queue.Count = 0 Then
+                                           unexpected.Add(dlg.Text & ": " & String.Join(" ", Descendants(dlg).Select(Function(c) c.Text)) & CStr(dlg.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(dlg)))
+                                           dlg.Close()
+                                       Else
+                                           ' Run after this tick, so the timer also answers the windows the answer opens.
+                                           Dim answer = queue.Dequeue()
+                                           dlg.BeginInvoke(New Action(Sub()
+                                                                          Try
+                                                                              answer(dlg)
+                                                                          Catch ex As Exception
+                                                                              unexpected.Add(ex.Message)
+                                                                              dlg.Close()
+                                                                          End Try
+                                                                      End Sub))
+                                       End If
+                                   End Sub
+            timer.Start()
+            job()
+        End Using
+        Assert.Empty(unexpected)
+        Assert.Empty(queue)
+    End Sub
+
+    Private Shared Sub Click(form As frmMain, item As String)
+        CType(Ctl(form, item), ToolStripItem).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ConfigurationIsSavedClearedAndLoadedAgain()
+        Dim form As frmMain = DefaultFrmMain()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim file As String = Path.Combine(dir, "room.cfg")
+        Try
+            form.mainDirectory = dir
+            form.ActiveMasterController = New MasterController(New ControlDevice(Path.Combine(Example, "Devices", "SV-551.xml")), 1)
+            Answering(Sub() Click(form, "SaveToolStripMenuItem"), ChooseFile(file, "Save"))
+            Answering(Sub() Click(form, "NewConfigToolStripMenuItem"), Sub(d) Press(d, "OK"))
+            Assert.Null(form.ActiveMasterController)
+            Answering(Sub() Click(form, "LoadToolStripMenuItem"), ChooseFile(file, "Open"))
+            Assert.Equal("SV-551", form.ActiveMasterController.ControlDevice.Model)
+            Assert.NotEmpty(form.ActiveMasterController.Triggers.Triggers)
+            Assert.Equal(form.ActiveMasterController.Triggers.Triggers.Count, CType(Ctl(form, "LBConfiguredTriggers"), ListBox).Items.Count)
+        Finally
+            form.Dispose()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeviceIsConnectedConfiguredAndDisconnected()
+        Dim unit As New Device.Unit(6150, 6151, 6152)
+        Dim form As frmMain = DefaultFrmMain()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Try
+            Answering(Sub() Click(form, "ConnectToolStripMenuItem1"),
+                      Sub(d)
+                          CType(Ctl(d, "rbnEthernet"), RadioButton).Checked = True
+                          CType(Ctl(d, "iptxtAddress"), ipTextbox.ipTextBox).IPaddress = "127.0.0.1"
+                          CType(Ctl(d, "portTxt"), TextBox).Text = "6151"
+                          Press(d, "OK")
+                      End Sub)
+            Assert.True(form.IsDeviceConnected())
+
+            Answering(Sub() Click(form, "SetMACToolStripMenuItem"),
+                      Sub(d)
+                          CType(Ctl(d, "txtInput"), TextBox).Text = "00-1D-56-00-00-2A"
+                          Press(d, "OK")
+                      End Sub)
+            Assert.Equal("00-1D-56-00-00-2A", unit.state("NTMC"))
+
+            form.mainDirectory = dir
+            form.GLTelvilorFilesFolder = dir & "\GL\TelvilorFiles\"
+            form.ActiveMasterController = New MasterController(New ControlDevice(Path.Combine(Example, "Devices", "SV-551.xml")), 1)
+            Answering(Sub() Click(form, "AssignConfigurationToolStripMenuItem"), Sub(d) Press(d, "OK"), Sub(d) Press(d, "OK"))
+            Assert.Contains("main.ksc", unit.files.Keys)
+
+            Click(form, "DisconnectToolStripMenuItem1")
+            Assert.False(form.IsDeviceConnected())
+        Finally
+            form.Dispose()
+            unit.Stop()
+            If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DriversAreImportedAndEdited()
+        Dim form As frmMain = DefaultFrmMain()
+        Dim library As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xml")
+        Try
+            Answering(Sub() Click(form, "ImportForeignDriversToolStripMenuItem"),
+                      Sub(d)
+                          CType(Ctl(d, "btnImportForeignDrivers"), Button).PerformClick()
+                          Assert.Contains(CType(Ctl(d, "lstForeignDrivers"), ListBox).Items.Cast(Of Object)(), Function(x) x.ToString().Contains("Example - Screen SC-2 - 1.0 : Serial(2)"))
+                          Press(d, "Close")
+                      End Sub,
+                      ChooseFile(Path.Combine(Example, "Foreign", "Screen-SC-2.txt"), "Open"))
+
+            form.defaultDriversFileName = library
+            Answering(Sub() Click(form, "ManageDriversToolStripMenuItem"),
+                      Sub(d)
+                          CType(Ctl(d, "btnNewVendor"), Button).PerformClick()
+                          CType(Ctl(d, "btnOK"), Button).PerformClick()
+                      End Sub,
+                      Sub(d)
+                          CType(Ctl(d, "txtInput"), TextBox).Text = "Acme"
+                          Press(d, "OK")
+                      End Sub)
+            Assert.True(Drivers.Load(library))
+            Assert.Contains(Drivers.GetInstance().GetVendors(), Function(v) v.Name = "Acme")
+        Finally
+            form.Dispose()
+            IO.File.Delete(library)
+        End Try
+    End Sub
+End Class
