@@ -18,30 +18,8 @@ using Xunit;
 namespace CSharpTests
 {
     /// <summary>002's connection and device-details dialogs against the device stand-in on free loopback ports.</summary>
-    public class KCommDialogsTests : IDisposable
+    public class KCommDialogsTests : StandInUnit
     {
-        readonly int tcpPort = FreePort(), udpPort = FreePort();
-        readonly Device.Unit unit;
-
-        public KCommDialogsTests()
-        {
-            unit = new Device.Unit(tcpPort, udpPort, FreePort());
-        }
-
-        public void Dispose()
-        {
-            unit.Stop();
-        }
-
-        static int FreePort()
-        {
-            var l = new TcpListener(IPAddress.Loopback, 0);
-            l.Start();
-            int port = ((IPEndPoint)l.LocalEndpoint).Port;
-            l.Stop();
-            return port;
-        }
-
         static object Call(object o, string method, params object[] args)
         {
             return o.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(o, args);

@@ -12,46 +12,8 @@ using Xunit;
 namespace CSharpTests
 {
     /// <summary>KComm against the device stand-in, started on free loopback ports.</summary>
-    public class KCommTests : IDisposable
+    public class KCommTests : StandInUnit
     {
-        readonly int tcpPort = FreePort(), udpPort = FreePort(), httpPort = FreePort();
-        readonly Device.Unit unit;
-
-        public KCommTests()
-        {
-            unit = new Device.Unit(tcpPort, udpPort, httpPort);
-        }
-
-        public void Dispose()
-        {
-            unit.Stop();
-        }
-
-        static int FreePort()
-        {
-            var l = new TcpListener(IPAddress.Loopback, 0);
-            l.Start();
-            int port = ((IPEndPoint)l.LocalEndpoint).Port;
-            l.Stop();
-            return port;
-        }
-
-        Connection Tcp()
-        {
-            var c = new ConnectionTCP();
-            c.addConnectionParams(new ConnectionParamsTCP { ipAddress = IPAddress.Loopback, port = tcpPort, connection_type = CONNECTION_TYPE.TCP });
-            c.Connect();
-            return c;
-        }
-
-        Connection Udp()
-        {
-            var c = new ConnectionUDP();
-            c.addConnectionParams(new ConnectionParamsUDP { ipAddress = IPAddress.Loopback, port = udpPort, connection_type = CONNECTION_TYPE.UDP });
-            c.Connect();
-            return c;
-        }
-
         [Fact]
         public void Handshake_and_queries_are_answered_from_the_unit_state()
         {

@@ -21,38 +21,13 @@ using Engine = KUploadBase.KUploadBase;
 namespace CSharpTests
 {
     /// <summary>kUpload's jobs against the device stand-in, started on free loopback ports.</summary>
-    public class KUploadTests : IDisposable
+    public class KUploadTests : StandInUnit
     {
-        readonly int tcpPort = FreePort(), udpPort = FreePort();
-        readonly Device.Unit unit;
         readonly string dir = Path.Combine(Path.GetTempPath(), "kupload_" + Path.GetRandomFileName());
 
         public KUploadTests()
         {
-            unit = new Device.Unit(tcpPort, udpPort, FreePort());
             Directory.CreateDirectory(dir);
-        }
-
-        public void Dispose()
-        {
-            unit.Stop();
-        }
-
-        static int FreePort()
-        {
-            var l = new TcpListener(IPAddress.Loopback, 0);
-            l.Start();
-            int port = ((IPEndPoint)l.LocalEndpoint).Port;
-            l.Stop();
-            return port;
-        }
-
-        Connection Tcp()
-        {
-            var c = new ConnectionTCP();
-            c.addConnectionParams(new ConnectionParamsTCP { ipAddress = IPAddress.Loopback, port = tcpPort, connection_type = CONNECTION_TYPE.TCP });
-            c.Connect();
-            return c;
         }
 
         static T Field<T>(object o, string name)

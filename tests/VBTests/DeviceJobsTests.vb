@@ -32,6 +32,25 @@ Public Class DeviceJobsTests
     End Function
 
     ''' <summary>Runs a job, answering each message dialog it shows with OK; returns their texts.</summary>
+    ''' <summary>Uploads the file to KNET ID 1 through kUpload's update control, as the program does; the message of the first event it reports, Nothing when none comes in time.</summary>
+    Private Shared Function Upload(conn As Connection, file As String, seconds As Integer) As String
+        Dim ctl As New kUpload.KUpdateControlBasic()
+        Dim why As String = Nothing
+        AddHandler ctl.e_eventHasOcurred, Sub(st, msg) If why Is Nothing Then why = msg
+        ctl.CreateControl()
+        ctl.initControl(True)
+        ctl.KnetIDEnabled = True
+        ctl.KnetID = 1
+        ctl.SetFile(file)
+        ctl.SetConnection(conn)
+        ctl.initUpload()
+        Dim until = Now.AddSeconds(seconds)
+        While why Is Nothing AndAlso Now < until
+            Application.DoEvents()
+        End While
+        Return why
+    End Function
+
     Private Shared Function Answering(job As Action) As List(Of String)
         Dim texts As New List(Of String)
         Using timer As New Timer With {.Interval = 100}
@@ -90,22 +109,7 @@ Public Class DeviceJobsTests
         Dim file As String = Path.Combine(Path.GetTempPath(), "knetSet.ini")
         IO.File.WriteAllText(file, "[KID:1]")
         Try
-            Dim conn = Connect(6136)
-            Dim ctl As New kUpload.KUpdateControlBasic()
-            Dim events As New List(Of kUpload.KUpdateControlBasic.EVENT_STATUS)
-            AddHandler ctl.e_eventHasOcurred, Sub(s, m) events.Add(s)
-            ctl.CreateControl()
-            ctl.initControl(True)
-            ctl.KnetIDEnabled = True
-            ctl.KnetID = 1
-            ctl.SetFile(file)
-            ctl.SetConnection(conn)
-            ctl.initUpload()
-            Dim until = Now.AddSeconds(20)
-            While events.Count = 0 AndAlso Now < until
-                Application.DoEvents()
-            End While
-            Assert.Equal(kUpload.KUpdateControlBasic.EVENT_STATUS.FINISHED, events.Single())
+            Assert.Equal("Upload Finished", Upload(Connect(6136), file, 20))
             Assert.Equal("[KID:1]", Text.Encoding.ASCII.GetString(unit.files("knetSet.ini")))
         Finally
             unit.Stop()
@@ -176,25 +180,7 @@ Public Class DeviceJobsTests
             Assert.True(CM("DeviceFormat", conn))
             Dim kpt As String = Nothing
             Assert.Empty(Answering(Sub() kpt = CM("CreateProjectKPT", m, dir, New Text.StringBuilder(), New Text.StringBuilder(), dir & "\room.kpr")))
-            Dim ctl As New kUpload.KUpdateControlBasic()
-            Dim events As New List(Of kUpload.KUpdateControlBasic.EVENT_STATUS)
-            Dim why As String = ""
-            AddHandler ctl.e_eventHasOcurred, Sub(st, msg)
-                                                   events.Add(st)
-                                                   why = msg
-                                               End Sub
-            ctl.CreateControl()
-            ctl.initControl(True)
-            ctl.KnetIDEnabled = True
-            ctl.KnetID = 1
-            ctl.SetFile(kpt)
-            ctl.SetConnection(conn)
-            ctl.initUpload()
-            Dim until = Now.AddSeconds(150)
-            While events.Count = 0 AndAlso Now < until
-                Application.DoEvents()
-            End While
-            Assert.Equal("Upload Finished", why)
+            Assert.Equal("Upload Finished", Upload(conn, kpt, 150))
             Assert.Contains("projectFile.kpr", unit.files.Keys)
             Assert.Contains("TelvilorConf.ini", unit.files.Keys)
             Assert.Contains("index.htm", unit.files.Keys)
