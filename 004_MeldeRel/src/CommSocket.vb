@@ -722,8 +722,8 @@ Public Class CommSocket
             LoadFirmwareUpgrade.lblLeftTime.Visible = True
             LoadFirmwareUpgrade.lblLeftTime.Text = "Uploading ... " & vbNewLine & LoadFWUpgrade.ProgressBar1.Value.ToString + "% Completed"
 
-            For pt As Integer = 0 To noOfBuffers + 1 Step 1
-                If pt = noOfBuffers + 1 Then
+            For pt As Integer = 0 To noOfBuffers Step 1
+                If pt = noOfBuffers Then
                     ReDim sBuffer(noOfbytesforlastBuffer + 5)
                     dataLen = noOfbytesforlastBuffer + 2
                 End If

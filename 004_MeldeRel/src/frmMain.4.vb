@@ -442,7 +442,7 @@ Partial Public Class frmMain
         Dim instrint As Integer
         Dim buffer As Byte() = Nothing
         Try
-            ' Commands go out in queue order. The first missing reply, or reply without "OK",
+            ' Commands go out in queue order. The first missing reply, or reply with "ERR",
             ' stops the loop and leaves later commands unsent.
             For i As Integer = 0 To counter
                 Dim sendBuf As Byte() = Encoding.ASCII.GetBytes(sendstr(i))
@@ -450,7 +450,7 @@ Partial Public Class frmMain
                 Dim somstr = returnstr(i)
                 If instrint > 0 Then
                     returnstr(i) = Encoding.ASCII.GetString(buffer)
-                    If (Encoding.ASCII.GetString(buffer).Contains("OK")) Then
+                    If Not Encoding.ASCII.GetString(buffer).Contains("ERR") Then
                         'Update the interface settings - for write or read from file later
                         updatedDetails = GetDeviceDetail()
 

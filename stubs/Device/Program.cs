@@ -59,7 +59,7 @@ namespace Device
             { "NTMSK", "255.0.0.0" }, { "NTMC", "00-1D-56-00-00-01" }, { "NTDH", "0" }, { "ETHP", "5000" },
             { "ETHP TCP", "5000" }, { "ETHP UDP", "50000" }, { "NET-DNS 1", "127.0.0.1" }, { "NET-DNS 2", "127.0.0.1" },
             { "TIME-LOC", "0,0" }, { "TIME-SRV", "0,127.0.0.1,0" }, { "SECUR", "0" }, { "PASS ADMIN", "33333" },
-            { "PASS USER", "" }, { "DESCRIPTION 1", "Controller" }, { "BACKLIT", "50" }, { "LOCK-KEY", "0000" },
+            { "PASS USER", "" }, { "DESCRIPTION 1", "Controller" }, { "BACKLIT", "2" }, { "LOCK-KEY", "0000" },
             { "KNET-FUNC", "0" }, { "MAP-BTN 1", "1" }, { "MAP-BTN 2", "2" }, { "MAP-BTN 3", "3" },
         };
         /// <summary>Loaded files by name (LOAD) or by load command (firmware, FPGA, memory file).</summary>
@@ -325,6 +325,9 @@ namespace Device
                         return Line("TIME ERR 003");
                     clockOffset = time - DateTime.Now;
                     return Line("TIME " + param + " OK");
+                case "SECUR":
+                    // The programs' secure-mode lists send ON / OFF for 1 / 0.
+                    return Set(command, command, param.ToUpperInvariant() == "ON" ? "1" : param.ToUpperInvariant() == "OFF" ? "0" : param, false);
                 case "MACRO-CLR":
                     foreach (string key in macros.Keys.Where(k => k.Split(',')[0] == param).ToList()) macros.Remove(key);
                     return Line("MACRO-CLR " + param + " OK");

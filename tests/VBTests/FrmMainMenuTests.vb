@@ -79,6 +79,16 @@ Public Class FrmMainMenuTests
         Assert.Empty(queue)
     End Sub
 
+    ''' <summary>Answers ConnectDeviceDlg: Ethernet (UDP) to the stand-in on this machine.</summary>
+    Private Shared Function ConnectOn(port As Integer) As Action(Of Form)
+        Return Sub(d)
+                   CType(Ctl(d, "rbnEthernet"), RadioButton).Checked = True
+                   CType(Ctl(d, "iptxtAddress"), ipTextbox.ipTextBox).IPaddress = "127.0.0.1"
+                   CType(Ctl(d, "portTxt"), TextBox).Text = port.ToString()
+                   Press(d, "OK")
+               End Sub
+    End Function
+
     Private Shared Sub Click(form As frmMain, item As String)
         CType(Ctl(form, item), ToolStripItem).PerformClick()
     End Sub
@@ -105,18 +115,42 @@ Public Class FrmMainMenuTests
     End Sub
 
     <Fact>
+    Public Sub FirmwareIsUploadedFromTheLoadFWMenu()
+        Dim unit As New Device.Unit(6160, 6161, 6162)
+        ' The dialog always logs in, with the program's admin password (set by a secured connect or a password change).
+        unit.state("PASS ADMIN") = GeneralComm.AdminPass
+        Dim form As frmMain = DefaultFrmMain()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim file As String = Path.Combine(dir, "SV-551_v2.kfw")
+        IO.File.WriteAllBytes(file, Enumerable.Range(0, 250).Select(Function(i) CByte(i Mod 251)).ToArray())
+        Dim connect As Action(Of Form) = ConnectOn(6161)
+        Try
+            Answering(Sub() Click(form, "ConnectToolStripMenuItem1"), connect)
+            Answering(Sub() Click(form, "LoadFWToolStripMenuItem"),
+                      Sub(d)
+                          For Each name In {"btnConnect", "lstOptionalDevices", "btnSet", "btnStart", "Button1"}
+                              If name.StartsWith("lst") Then CType(Ctl(d, name), ListBox).SelectedIndex = 0 Else CType(Ctl(d, name), Button).PerformClick()
+                          Next
+                      End Sub,
+                      connect, ChooseFile(file, "Open"), Sub(d) Press(d, "Yes"),
+                      Sub(d)
+                          Assert.Contains("successfully", CStr(d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)))
+                          Press(d, "OK")
+                      End Sub)
+        Finally
+            form.Dispose()
+            unit.Stop()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DeviceIsConnectedConfiguredAndDisconnected()
         Dim unit As New Device.Unit(6150, 6151, 6152)
         Dim form As frmMain = DefaultFrmMain()
         Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Try
-            Answering(Sub() Click(form, "ConnectToolStripMenuItem1"),
-                      Sub(d)
-                          CType(Ctl(d, "rbnEthernet"), RadioButton).Checked = True
-                          CType(Ctl(d, "iptxtAddress"), ipTextbox.ipTextBox).IPaddress = "127.0.0.1"
-                          CType(Ctl(d, "portTxt"), TextBox).Text = "6151"
-                          Press(d, "OK")
-                      End Sub)
+            Answering(Sub() Click(form, "ConnectToolStripMenuItem1"), ConnectOn(6151))
             Assert.True(form.IsDeviceConnected())
 
             Answering(Sub() Click(form, "SetMACToolStripMenuItem"),
@@ -138,6 +172,52 @@ Public Class FrmMainMenuTests
             form.Dispose()
             unit.Stop()
             If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GeneralSettingsAreReadAndSentToTheDevice()
+        Dim unit As New Device.Unit(6170, 6171, 6172)
+        Dim form As frmMain = DefaultFrmMain()
+        ' The general settings tab stays hidden in the program, so its buttons' events are raised directly.
+        Dim raise = Sub(button As String) GetType(Button).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl(form, button), {EventArgs.Empty})
+        Try
+            form.ActiveMasterController = New MasterController(New ControlDevice(Path.Combine(Example, "Devices", "SV-551.xml")), 1)
+            form.ActiveControlModule = form.ActiveMasterController
+            Answering(Sub() raise("btnConnect"), ConnectOn(6171))
+            Assert.Equal("Room-1", CType(Ctl(form, "txtName"), TextBox).Text)
+
+            CType(Ctl(form, "txtName"), TextBox).Text = "Hall"
+            CType(Ctl(form, "ipboxGateway"), ipTextbox.ipTextBox).IPaddress = "127.0.0.254"
+            CType(Ctl(form, "txtPINCode"), TextBox).Text = "1234"
+            CType(Ctl(form, "txtAdminPass"), TextBox).Text = "4444"
+            Answering(Sub() raise("BtnSetDeviceDetails"), Sub(d) Press(d, "OK"))
+            Assert.Equal({"Hall", "127.0.0.254", "4444"}, {unit.state("NAME"), unit.state("NTGT"), unit.state("PASS ADMIN")})
+            Assert.Contains("LOCK-KEY = 1,2,3,4", Text.Encoding.ASCII.GetString(unit.files("knetSet.ini")))
+        Finally
+            form.Dispose()
+            unit.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SiteManagerFindsTheUnit()
+        ' The test host reads no App.config: discovery is pointed at this machine, as MeldeRel.exe.config does.
+        CType(GetType(CommSocket).Assembly.GetType("MeldeRel.My.MySettings").GetProperty("Default").GetValue(Nothing), System.Configuration.ApplicationSettingsBase)("DiscoveryAddress") = "127.0.0.1"
+        Dim unit As New Device.Unit(5220, 50000, 5222)
+        Dim form As frmMain = DefaultFrmMain()
+        Try
+            Answering(Sub() Click(form, "SiteManagerToolStripMenuItem"),
+                      Sub(d)
+                          Dim tree As TreeView = CType(Ctl(d, "SiteTreeView"), TreeView)
+                          tree.SelectedNode = tree.Nodes(0).Nodes(0)
+                          Assert.Equal("Room-1 [127.0.0.1]", tree.SelectedNode.Text)
+                          Assert.Equal("00.1D.56.00.00.01", CType(Ctl(d, "txtDeviceMAC"), TextBox).Text)
+                          Press(d, "Cancel")
+                      End Sub)
+        Finally
+            form.Dispose()
+            unit.Stop()
         End Try
     End Sub
 
