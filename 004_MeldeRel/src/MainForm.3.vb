@@ -308,7 +308,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Function GetWorkingDirectory() As String
+    Friend Shared Function GetWorkingDirectory() As String
         Dim workingDir = String.Empty
         Try
             Dim deviceKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Telvilor\Telvilor K-Config2")

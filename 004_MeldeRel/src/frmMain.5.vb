@@ -21,7 +21,7 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        mainDirectory = CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Telvilor\Telvilor K-Config2", "WorkingDirectory", ""))
+        mainDirectory = MainForm.GetWorkingDirectory()
         defaultDriversFile = "Drivers3.xml"
         defaultDriversFileName = mainDirectory & "\" & defaultDriversFile
         defaultDriversFileNameOld = defaultDriversFileName
