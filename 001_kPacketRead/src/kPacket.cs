@@ -265,9 +265,8 @@ namespace kPacketRead
             model = model.Replace('_', '-').ToUpper();
             foreach (string m in this.info_model.Split(' '))
             {
-                // Substring match, so "X1" accepts a listed "X10"; an empty model matches any
-                // entry, including the empty one from the trailing space.
-                if (m.Replace('_', '-').ToUpper().Contains(model))
+                // Whole names only; the empty entry from the trailing space is skipped.
+                if (m.Length > 0 && m.Replace('_', '-').ToUpper() == model)
                 { return true; }
             }
             return false;

@@ -126,7 +126,7 @@ namespace kPacket
                             {
                                 // The packet takes the output name from the script, and it must be
                                 // set before the XML and archive are built.
-                                packetCreator.fileName = packetCreator.outputFile;
+                                packetCreator.fileName = Path.Combine(packetCreator.outputDir, packetCreator.outputFile);
                                 packetCreator.CreateXml();                       
                                 packetCreator.createZipFile();
                                 // info.xml is deleted after zipping, which assumes CreateXml wrote

@@ -167,7 +167,7 @@ namespace kPacket
             packetCreator.modelName = packetCreator.modelList[0];
             packetCreator.version = ed_version.EditText;
             packetCreator.outputFile = ed_output.EditText;
-            packetCreator.fileName = packetCreator.outputFile;
+            packetCreator.fileName = Path.Combine(packetCreator.outputDir, packetCreator.outputFile);
         }
 
         protected override void Dispose(bool disposing)

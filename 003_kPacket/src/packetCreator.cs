@@ -295,6 +295,7 @@ namespace kPacket
                 int models = 0;
                 modelNames = "";
                 fileNames = "";
+                outputDir = "";
                 XmlTextReader reader = new XmlTextReader(file);
                 reader.XmlResolver = null;
                 while (reader.Read())

@@ -18,7 +18,7 @@ public class KPacketReadTests
         using (var zip = new ZipFile())
         {
             zip.Password = "123";
-            zip.AddEntry("info.xml", "<Packet><Model name=\"VS-1\"/><Model name=\"VS-2\"/><Version name=\"1.2\"/>" +
+            zip.AddEntry("info.xml", "<Packet><Model name=\"SV-551\"/><Model name=\"RC-63\"/><Version name=\"1.2\"/>" +
                 "<File name=\"a.kfw\" type=\"FIRMWARE\" crc=\"ABCD\" size=\"4\"><FileParam EraseStartBlock=\"1\" EraseNumberOfBlocks=\"2\" EraseMemoryDeviceNumber=\"0\"/></File>" +
                 "<File name=\"b.xml\" type=\"XML\" crc=\"1234\" size=\"7\"/><PacketSize name=\"256\"/><FSFormat name=\"yes\"/></Packet>");
             zip.AddEntry("a.kfw", Encoding.ASCII.GetBytes("abcd"));
@@ -31,8 +31,9 @@ public class KPacketReadTests
         Assert.Equal("1.2", r.info_version);
         Assert.Equal("256", r.packet_size);
         Assert.True(r.fsformat);
-        Assert.True(r.checkModel("vs_2"));
-        Assert.False(r.checkModel("VS-3"));
+        Assert.True(r.checkModel("rc_63"));
+        Assert.False(r.checkModel("RC-6"));
+        Assert.False(r.checkModel(""));
         Assert.True(r.PacketFileParamList[0].IsApplyEraseToFile("a.mfs"));
         Assert.True(File.Exists(dir + "kpt_temp/a.kfw"));
         r.deleteFiles();
