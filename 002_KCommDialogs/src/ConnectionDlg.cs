@@ -582,7 +582,6 @@ namespace KCommDialogs
         private void saveProperties()
         {
             KCommDialogs.Properties.Settings.Default.udpAddress = tb_udpAddress.getText();          //saves udp address in settings
-            KCommDialogs.Properties.Settings.Default.udpPort = tb_udpPort.EditText;                  //saves udp port in settings
             KCommDialogs.Properties.Settings.Default.serialPort = cmbxSerialPort.Text;               //saves serial port in settings
             KCommDialogs.Properties.Settings.Default.usbPort = cmbUSBPorts.Text;                     //saves USB port in settings
             KCommDialogs.Properties.Settings.Default.serialBaud = cmbxSerialBaudRate.Text;           //saves serialBaud in settings
@@ -590,8 +589,7 @@ namespace KCommDialogs
             if (rbnEthernetUdp.Checked)
             {
                 KCommDialogs.Properties.Settings.Default.connectionSelected = "UDP";                  //saves udp selection option
-                // UDP and TCP ports are stored separately, since both share the one port box;
-                // udpPort above is also overwritten with the TCP port whenever TCP is chosen.
+                // UDP and TCP ports are stored separately, since both share the one port box.
                 KCommDialogs.Properties.Settings.Default.udpPort = tb_udpPort.EditText;
             }
             else if (rbnEthernetTcp.Checked)

@@ -1,5 +1,7 @@
 // Replaces the maker's connection library KComm (not in the repository): a link to a unit over
 // TCP, UDP or a serial port, with a receive thread that hands every reply line to the protocol.
+// A command sent on a link that was open and is closed now raises ConnectionError once, as a
+// broken link does.
 // File loads go out in the packets the project's own senders build (CommSocket.vb,
 // LoadFWUpgrade.vb): 2-byte packet number from 1, 2-byte length (data + 2), the data, and the
 // two trailing bytes "AA"; the unit answers each packet with a line holding OK or ERR.
@@ -36,6 +38,7 @@ namespace KComm.Connections
 
         protected ConnectionParams connectionParams;
         protected volatile bool connected;
+        volatile bool wasOpen;
         protected byte endByte = (byte)'\n';
 
         readonly object sync = new object();
@@ -43,6 +46,7 @@ namespace KComm.Connections
         readonly List<byte> line = new List<byte>();
         volatile Thread reader;
         string quietReply;
+        bool quiet;
 
         protected abstract void Open();
         protected abstract void Close();
@@ -67,6 +71,7 @@ namespace KComm.Connections
             Disconnect();
             Open();
             connected = true;
+            wasOpen = true;
             reader = new Thread(ReadLoop) { IsBackground = true, Name = "KComm receive" };
             reader.Start();
         }
@@ -106,6 +111,7 @@ namespace KComm.Connections
         void Broken()
         {
             connected = false;
+            wasOpen = false;
             reader = null;
             try { Close(); } catch (Exception) { }
             lock (sync) Monitor.PulseAll(sync);
@@ -114,7 +120,8 @@ namespace KComm.Connections
 
         /// <summary>
         /// Each complete line goes to the protocol before a waiting call sees it, so what the
-        /// protocol keeps (version, login) is set when the call returns; the events are raised after.
+        /// protocol keeps (version, login) is set when the call returns; the events are raised after,
+        /// except for the replies that SendWaitResponse and SendFileWaitResponse wait for.
         /// </summary>
         void Received(byte[] buffer, int count)
         {
@@ -132,7 +139,7 @@ namespace KComm.Connections
                     Action r = protocol.Parse(l);
                     // The answer to a SendCommandWaitResponse that asked not to raise it stays quiet.
                     if (quietReply != null && l.Contains("@" + quietReply)) quietReply = null;
-                    else if (r != null) raise.Add(r);
+                    else if (r != null && !quiet) raise.Add(r);
                 }
                 _buffer_data = received.ToArray();
                 Monitor.PulseAll(sync);
@@ -147,7 +154,15 @@ namespace KComm.Connections
 
         public void Send(byte[] data)
         {
-            if (!connected) return;
+            if (!connected)
+            {
+                if (wasOpen)
+                {
+                    wasOpen = false;
+                    ConnectionError?.Invoke();
+                }
+                return;
+            }
             Utils.writeToLogFile("Send: " + Encoding.ASCII.GetString(data).Trim());
             try
             {
@@ -162,14 +177,15 @@ namespace KComm.Connections
 
         /// <summary>
         /// Sends data and waits up to timeout seconds until what came back satisfies done;
-        /// returns what came back (empty when nothing did).
+        /// returns what came back (empty when nothing did). A quiet exchange raises no events.
         /// </summary>
-        string Exchange(byte[] data, Func<string, bool> done, long timeout)
+        string Exchange(byte[] data, Func<string, bool> done, long timeout, bool quiet = true)
         {
             lock (sync)
             {
                 received.Clear();
                 _buffer_data = new byte[0];
+                this.quiet = quiet;
             }
             Send(data);
             DateTime end = DateTime.Now.AddSeconds(timeout);
@@ -179,7 +195,11 @@ namespace KComm.Connections
                 {
                     string text = Encoding.ASCII.GetString(received.ToArray());
                     TimeSpan left = end - DateTime.Now;
-                    if (done(text) || !connected || left <= TimeSpan.Zero) return text;
+                    if (done(text) || !connected || left <= TimeSpan.Zero)
+                    {
+                        this.quiet = false;
+                        return text;
+                    }
                     Monitor.Wait(sync, left);
                 }
             }
@@ -246,7 +266,7 @@ namespace KComm.Connections
             string wire = protocol.WireName(command);
             lock (sync) quietReply = raiseEvent ? null : wire;
             string reply = Exchange(Encoding.ASCII.GetBytes(protocol.BuildCommand(command, parameters, query)),
-                                    t => CompleteLine(t) && (t.Contains("@" + wire) || t.Contains("ERR")), DEFAULT_TIMEOUT);
+                                    t => CompleteLine(t) && (t.Contains("@" + wire) || t.Contains("ERR")), DEFAULT_TIMEOUT, false);
             lock (sync) quietReply = null;
             return Protocol3000.Value(reply);
         }

@@ -18,7 +18,7 @@ namespace KComm.Protocols
         public enum LOGIN { LOGIN_NONE, LOGIN_USER, LOGIN_ADMIN }
 
         public delegate void dataReceivedHandler(string[] data, string type, int kid);
-        /// <summary>Raised on the receive thread for every reply line, answered or unsolicited.</summary>
+        /// <summary>Raised on the receive thread for every reply line, answered or unsolicited, but those that SendWaitResponse and SendFileWaitResponse wait for.</summary>
         public event dataReceivedHandler dataReceived;
 
         public int protocol_ver_mayor;

@@ -170,20 +170,39 @@ namespace KMain.KControls
         }
     }
 
-    /// <summary>An IPv4 address box.</summary>
+    /// <summary>
+    /// An IPv4 address box that keeps four parts 0-255: a text that is not an address goes back
+    /// to the last valid one when the box is left, and is never handed out.
+    /// </summary>
     public class KEditIp : KEdit
     {
+        private string last = "0.0.0.0";
+
         public KEditIp()
         {
             box.KeyPress += (s, e) => e.Handled = !char.IsControl(e.KeyChar) && !char.IsDigit(e.KeyChar) && e.KeyChar != '.';
+            box.TextChanged += (s, e) => { if (IsAddress(box.Text)) last = box.Text.Trim(); };
         }
 
-        public string getText() { return EditText; }
+        private static bool IsAddress(string text)
+        {
+            string[] parts = text.Trim().Split('.');
+            return parts.Length == 4 && Array.TrueForAll(parts, p => p.Length > 0 && p.Length <= 3
+                && Array.TrueForAll(p.ToCharArray(), char.IsDigit) && int.Parse(p) <= 255);
+        }
+
+        protected override void OnLeave(EventArgs e)
+        {
+            if (!IsAddress(EditText)) EditText = last;
+            base.OnLeave(e);
+        }
+
+        public string getText() { return IsAddress(EditText) ? EditText : last; }
 
         /// <summary>The address without leading zeros ("192.168.001.039" gives "192.168.1.39").</summary>
         public string getIpValue()
         {
-            string[] parts = EditText.Trim().Split('.');
+            string[] parts = getText().Trim().Split('.');
             for (int i = 0; i < parts.Length; i++)
             {
                 int n;

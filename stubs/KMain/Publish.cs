@@ -42,20 +42,24 @@ namespace kUpdateControl
     /// </summary>
     public class AppVersionUpdaterDialog : KMain.KDialog
     {
+        readonly Label message = new Label { AutoSize = true, Location = new Point(14, 18) };
+
         public AppVersionUpdaterDialog()
         {
             Text = "Check for updates";
             ClientSize = new Size(340, 110);
-            Controls.Add(new Label
-            {
-                Text = "This copy of " + KMain.KStyle.K_PORGRAM_NAME + " was not installed through ClickOnce,\r\nso it cannot check for updates.",
-                AutoSize = true,
-                Location = new Point(14, 18)
-            });
+            Controls.Add(message);
             var ok = new KMain.KControls.KButton { ButtonText = "OK", DialogResult = DialogResult.OK, Size = new Size(75, 25), Location = new Point(250, 72) };
             Controls.Add(ok);
             AcceptButton = ok;
             CancelButton = ok;
+        }
+
+        /// <summary>The program's name is set after the dialog is made, so the text is built when it is shown.</summary>
+        protected override void OnLoad(EventArgs e)
+        {
+            message.Text = "This copy of " + KMain.KStyle.K_PORGRAM_NAME + " was not installed through ClickOnce,\r\nso it cannot check for updates.";
+            base.OnLoad(e);
         }
     }
 }

@@ -133,7 +133,8 @@ namespace KUploadBase
                 if (type == "PACKET")
                 {
                     packet = new kPacketReader(FileName, Path.GetTempPath());
-                    if (!packet.checkModel(connectedModelName))
+                    // Without a model (MeldeRel's Sync checks the model itself) no package is refused.
+                    if ((connectedModelName != "") && !packet.checkModel(connectedModelName))
                     {
                         fail("This driver is not a valid\r\ndriver for this unit");
                         return;

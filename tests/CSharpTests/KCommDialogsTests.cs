@@ -88,6 +88,14 @@ namespace CSharpTests
             Assert.True(next.rbnEthernetUdp.Checked);
             Assert.Equal("127.0.0.1", next.tb_udpAddress.EditText);
             Assert.Equal(udpPort.ToString(), next.tb_udpPort.EditText);
+
+            // A TCP connection keeps the saved UDP port.
+            unit.state["SECUR"] = "0";
+            ConnectionDlg tcp = Dialog(true, tcpPort);
+            AnswerDialogs(() => Connect(tcp));
+            tcp.connect.Disconnect();
+            Call(tcp, "selectionChange_Click", tcp.rbnEthernetUdp, EventArgs.Empty);
+            Assert.Equal(udpPort.ToString(), tcp.tb_udpPort.EditText);
         }
 
         [Fact]

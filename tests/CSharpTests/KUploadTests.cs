@@ -163,6 +163,10 @@ namespace CSharpTests
             Assert.Equal("Room-1", name.EditText);
             Assert.Equal("SV-551", Field<KEdit>(form, "ed_unitmodel").EditText);
             Assert.Equal("255.0.0.0", Field<KEditIp>(form, "ed_netmask").EditText);
+            // The unit's same-CRC reply belongs to the upload, not to the window's handler.
+            string web = NewFile("web.mf", 400);
+            Upload(c, web, "SV-551");
+            Assert.Equal("Same CRC", Upload(c, web, "SV-551").Last().Value);
 
             name.EditText = "Hall-2";
             name.TextWasChanged = true;
@@ -180,6 +184,13 @@ namespace CSharpTests
             Thread.Sleep(300);
             Assert.Equal("Hall-2", unit.state["NAME"]);
             Assert.Equal("50000", unit.state["ETHP UDP"]);
+
+            // An upload closes the link; the next command reports it and the window is no longer connected.
+            Field<ToolStripMenuItem>(form, "connectToolStripMenuItem").Text = "Disconnect";
+            c.ConnectionError += (Connection.ConnectionErrorHandler)Delegate.CreateDelegate(typeof(Connection.ConnectionErrorHandler), form, "currentConnection_ConnectionError");
+            c.Disconnect();
+            Assert.Contains("Device is not responding\r\nTry to reconnect the device", AnswerDialogs(() => Call(form, "kButton1_Click", null, EventArgs.Empty)));
+            Assert.Equal("Not connected", Field<Label>(form, "lb_connection").Text);
         }
 
         [Fact]
