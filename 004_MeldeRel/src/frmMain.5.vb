@@ -47,11 +47,12 @@ Partial Public Class frmMain
     End Property
 
     ''' <summary>
-    ''' Lists the active master controller's triggers; none is selected afterwards.
+    ''' Lists the active master controller's triggers; none is selected afterwards, and the trigger
+    ''' buttons are set for that (clearing the list raises no SelectedIndexChanged).
     ''' </summary>
     Private Sub InitConfiguredTriggers()
         LBConfiguredTriggers.Items.Clear()
-        _activeTrigger = Nothing
+        LBConfiguredTriggers_SelectedIndexChanged(Nothing, Nothing)
         If ActiveMasterController Is Nothing Then Return
         ' GPI/O triggers are offered when the master or a module has an ADIO input.
         BtnADIOTrigger.Visible = ActiveMasterController.HasAdioInput() OrElse ActiveMasterController.ControlModules.Any(Function(cm) cm.HasAdioInput())
@@ -65,7 +66,11 @@ Partial Public Class frmMain
     End Function
 
     Private Sub ConnectToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConnectToolStripMenuItem1.Click
-        If ConnectDeviceDlg.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return
+        If ConnectDeviceDlg.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+            ' The dialog sets CommSocket's method as it opens: a cancel keeps the connection frmMain had.
+            CommSocket.GetInstance().connection._CommunicationMethod = currentConn.ProtocolType
+            Return
+        End If
         currentConn.ProtocolType = ConnectDeviceDlg.selectedCommunicationMethod
         currentConn.IP = ConnectDeviceDlg.selectedIPAddress
         currentConn.Port = ConnectDeviceDlg.selectedEthPort
@@ -207,12 +212,15 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Loads each named file to the device with this text as its content: "#LOAD name,size", and
-    ''' once the device answers with expectedReply, the content in numbered packets. False as soon
-    ''' as one fails.
+    ''' Loads each named file to the device with this text (UTF-8) or these bytes as its content:
+    ''' "#LOAD name,size", and once the device answers with expectedReply, the content in numbered
+    ''' packets. False as soon as one fails.
     ''' </summary>
     Public Function SendingFileToDevice(ByVal fileNames As String(), ByVal content As StringBuilder, ByVal expectedReply As String) As Boolean
-        Dim data As Byte() = Encoding.UTF8.GetBytes(content.ToString())
+        Return SendingFileToDevice(fileNames, Encoding.UTF8.GetBytes(content.ToString()), expectedReply)
+    End Function
+
+    Public Function SendingFileToDevice(ByVal fileNames As String(), ByVal data As Byte(), ByVal expectedReply As String) As Boolean
         Dim cs As CommSocket = CommSocket.GetInstance()
         For Each fileName As String In fileNames
             Dim reply As Byte() = Nothing

@@ -254,7 +254,7 @@ Partial Public Class frmMain
     Private Function SendFilesToDevice(ByVal files As List(Of String)) As Boolean
         For Each f As String In files
             Dim name As String = Path.GetFileName(f.Replace("\"c, "/"c))
-            If File.Exists(f) AndAlso Not SendingFileToDevice({name}, New StringBuilder(File.ReadAllText(f)), "READY") Then
+            If File.Exists(f) AndAlso Not SendingFileToDevice({name}, File.ReadAllBytes(f), "READY") Then
                 MsgBox("Failed to send " & name & " to the device", MsgBoxStyle.Critical)
                 Return False
             End If

@@ -36,11 +36,11 @@ Partial Public Class frmMain
         Dim selected As Boolean = trigger IsNot Nothing
         Dim hasActions As Boolean = selected AndAlso trigger.GetActionList.Count > 0
 
-        ' AllOn and AllOff schedules, Startup and Inactivity triggers cannot be deleted; Startup and
-        ' Knob triggers have no edit dialog.
+        ' AllOn and AllOff schedules, Startup and Inactivity triggers cannot be deleted; only the kinds
+        ' BtnEditTrigger_Click has a dialog for are edited.
         Dim isFixed As Boolean = TypeOf trigger Is ScheduleTrigger AndAlso CType(trigger, ScheduleTrigger).ScheduleType <> ScheduleTriggerType.Basic
         BtnDeleteTrigger.Enabled = selected AndAlso Not isFixed AndAlso trigger.Type <> TriggerType.Startup AndAlso trigger.Type <> TriggerType.Inactivity
-        BtnEditTrigger.Enabled = selected AndAlso trigger.Type <> TriggerType.Startup AndAlso trigger.Type <> TriggerType.Knob
+        BtnEditTrigger.Enabled = selected AndAlso {TriggerType.MonitorEvents, TriggerType.Inactivity, TriggerType.Schedule, TriggerType.Timer, TriggerType.ADIO}.Contains(trigger.Type)
         BtnSetSchedule.Enabled = selected AndAlso trigger.Type = TriggerType.Schedule
         BtnClearTrigger.Enabled = hasActions
         BtnCopyTrigger.Enabled = hasActions

@@ -63,6 +63,9 @@ Public Class FrmMainControlTests
         Click("BtnDeleteTrigger")
         Assert.DoesNotContain(lobby, triggers)
         Assert.Equal(4, list.Items.Count)
+        Assert.False(Ctl(Of Button)("BtnEditTrigger").Enabled)
+        list.SelectedIndex = list.Items.Add(New ButtonTrigger())
+        Assert.False(Ctl(Of Button)("BtnEditTrigger").Enabled)
     End Sub
 
     <Fact>

@@ -150,6 +150,8 @@ Public Class FrmMainMenuTests
         Dim form As frmMain = DefaultFrmMain()
         Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Try
+            Answering(Sub() Click(form, "ConnectToolStripMenuItem1"), Sub(d) Press(d, "Cancel"))
+            Assert.False(form.IsDeviceConnected())
             Answering(Sub() Click(form, "ConnectToolStripMenuItem1"), ConnectOn(6151))
             Assert.True(form.IsDeviceConnected())
 
@@ -162,9 +164,12 @@ Public Class FrmMainMenuTests
 
             form.mainDirectory = dir
             form.GLTelvilorFilesFolder = dir & "\GL\TelvilorFiles\"
-            form.ActiveMasterController = New MasterController(New ControlDevice(Path.Combine(Example, "Devices", "SV-551.xml")), 1)
+            form.ActiveMasterController = New MasterController(New ControlDevice(Example & "\Devices\SV-551.xml"), 1)
+            Directory.CreateDirectory(dir & "/Devices")
             Answering(Sub() Click(form, "AssignConfigurationToolStripMenuItem"), Sub(d) Press(d, "OK"), Sub(d) Press(d, "OK"))
             Assert.Contains("main.ksc", unit.files.Keys)
+            Answering(Sub() Click(form, "SendingGLWebPageToDeviceToolStripMenuItem"), Sub(d) Press(d, "OK"))
+            Assert.Equal(IO.File.ReadAllBytes(dir & "/GL/WebAccess/addIcon.png"), unit.files("addIcon.png"))
 
             Click(form, "DisconnectToolStripMenuItem1")
             Assert.False(form.IsDeviceConnected())
