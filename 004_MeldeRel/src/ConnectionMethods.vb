@@ -550,8 +550,8 @@ Module ConnectionMethods
         Dim splitProjTable() As String
         Dim CurrProjectName As String
         currentProjectFile = CurrProjectNameWithPath
-        splitProjTable = CurrProjectNameWithPath.Split(CType("\", Char))
-        ' The name is the text after the last backslash, so "C:\p\room.kpr" gives "room.kpr".
+        splitProjTable = CurrProjectNameWithPath.Split("\"c, "/"c)
+        ' The name is the text after the last separator, so "C:\p\room.kpr" gives "room.kpr".
         CurrProjectName = splitProjTable(splitProjTable.Length - 1)
         File.WriteAllText(ExtractFolder & "\" & "info.txt", "ProjectName=" & CurrProjectName)
 

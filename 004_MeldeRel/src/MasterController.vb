@@ -24,9 +24,7 @@ Public Class MasterController
         End Get
         Set(ByVal value As String)
             _ip = value
-
-            _ip = _ip.Replace(".00", ".")
-            _ip = _ip.Replace(".0", ".")
+            DeviceDetail.CheckIPvalidation(_ip)
 
         End Set
     End Property

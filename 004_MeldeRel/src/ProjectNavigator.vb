@@ -699,6 +699,9 @@ Public Class ProjectNavigator
                         tnChild.Text = cmChild.ToString
                     End If
                 Next
+                ' The master, whose node is the parent, becomes the active module.
+                Me.ActiveControlModule = Me._activeMasterController
+                Me.tvSiteByLocation.SelectedNode = tn.Parent
             End If
         End If
 

@@ -130,8 +130,7 @@ Public Sub GenerateTelvilorConfFileForGlobalLogic(ByRef TelvilorConfForGL As Str
     Dim telvilorConfStr As New StringBuilder
     Dim MasterStr = vbCrLf & "[Master_Settings:1]" & vbCrLf
     MasterStr &= "Model Name=" & ActiveMasterController.ControlDevice.Model.Trim() & vbCrLf
-    ' Twice: MasterIP drops zero octets, and two in a row ("127...1") need two passes.
-    MasterStr &= "IP Address=" & ActiveMasterController.MasterIP.Trim().Replace("..", ".0.").Replace("..", ".0.") & vbCrLf
+    MasterStr &= "IP Address=" & ActiveMasterController.MasterIP.Trim().Replace("..", ".0.") & vbCrLf
     MasterStr &= "Port=" & ActiveMasterController.MasterPort.Trim() & vbCrLf
     MasterStr &= "Description=" & ActiveMasterController.Description & vbCrLf
     MasterStr &= "ConfigurationfilePath=" & workingDirectory & "\Devices\" & ActiveMasterController.ControlDevice.FileName & vbCrLf

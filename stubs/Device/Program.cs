@@ -54,11 +54,11 @@ namespace Device
         /// <summary>The unit's settings: "COMMAND" or "COMMAND KEY" -> value.</summary>
         public readonly Dictionary<string, string> state = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase)
         {
-            { "MODEL", "SV-551" }, { "NAME", "Room-1" }, { "VERSION", "1.20" }, { "SN", "00000000000001" },
+            { "MODEL", "SV-551" }, { "NAME", "Room-1" }, { "VERSION", "1.20.0.1" }, { "SN", "00000000000001" },
             { "PROT-VER", "3000:2.0" }, { "MACH-NUM", "1" }, { "NTIP", "127.0.0.1" }, { "NTGT", "127.0.0.1" },
             { "NTMSK", "255.0.0.0" }, { "NTMC", "00-1D-56-00-00-01" }, { "NTDH", "0" }, { "ETHP", "5000" },
             { "ETHP TCP", "5000" }, { "ETHP UDP", "50000" }, { "NET-DNS 1", "127.0.0.1" }, { "NET-DNS 2", "127.0.0.1" },
-            { "TIME-LOC", "0,0" }, { "TIME-SRV", "0,127.0.0.1,0" }, { "SECUR", "0" }, { "PASS ADMIN", "33333" },
+            { "TIME-LOC", "0,0" }, { "TIME-SRV", "0,127.0.0.1,0" }, { "SECUR", "OFF" }, { "PASS ADMIN", "33333" },
             { "PASS USER", "" }, { "DESCRIPTION 1", "Controller" }, { "BACKLIT", "2" }, { "LOCK-KEY", "0000" },
             { "KNET-FUNC", "0" }, { "MAP-BTN 1", "1" }, { "MAP-BTN 2", "2" }, { "MAP-BTN 3", "3" },
         };
@@ -288,7 +288,7 @@ namespace Device
             string[] p = param == "" ? new string[0] : param.Split(',').Select(x => x.Trim()).ToArray();
 
             if (command.EndsWith("?")) return Query(command.TrimEnd('?'), p);
-            if (state["SECUR"] == "1" && !s.admin && command != "LOGIN") return Line(command + " ERR 004");
+            if (state["SECUR"] == "ON" && !s.admin && command != "LOGIN") return Line(command + " ERR 004");
 
             int length;
             switch (command)
@@ -326,8 +326,8 @@ namespace Device
                     clockOffset = time - DateTime.Now;
                     return Line("TIME " + param + " OK");
                 case "SECUR":
-                    // The programs' secure-mode lists send ON / OFF for 1 / 0.
-                    return Set(command, command, param.ToUpperInvariant() == "ON" ? "1" : param.ToUpperInvariant() == "OFF" ? "0" : param, false);
+                    // The programs' secure-mode lists send ON / OFF, the form a query answers.
+                    return Set(command, command, param.ToUpperInvariant(), false);
                 case "MACRO-CLR":
                     foreach (string key in macros.Keys.Where(k => k.Split(',')[0] == param).ToList()) macros.Remove(key);
                     return Line("MACRO-CLR " + param + " OK");
@@ -392,8 +392,10 @@ namespace Device
                     return parts.Length == 4 && parts.All(x => byte.TryParse(x, out _));
                 case "ETHP":
                     return int.TryParse(value, out n) && n > 0 && n < 65536;
-                case "NTDH": case "SECUR": case "KNET-FUNC":
+                case "NTDH": case "KNET-FUNC":
                     return value == "0" || value == "1";
+                case "SECUR":
+                    return value == "ON" || value == "OFF";
                 case "MACH-NUM":
                     return int.TryParse(value, out n) && n >= 1 && n <= 255;
                 case "NTMC":

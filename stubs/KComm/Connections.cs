@@ -210,10 +210,13 @@ namespace KComm.Connections
             return text.Length > 0 && text[text.Length - 1] == (char)endByte;
         }
 
-        /// <summary>Waits for the expected text, or for an ERR line.</summary>
+        /// <summary>
+        /// Waits for the expected text, or for an ERR line; returns what came back without line ends,
+        /// as DeviceDetail's parsers take the values. The one-line forms below keep the line end.
+        /// </summary>
         public string SendWaitResponse(byte[] command, string expected, long timeout = DEFAULT_TIMEOUT)
         {
-            return Exchange(command, t => t.Contains(expected) || (t.Contains("ERR") && CompleteLine(t)), timeout);
+            return Exchange(command, t => t.Contains(expected) || (t.Contains("ERR") && CompleteLine(t)), timeout).Replace("\r", "").Replace("\n", "");
         }
 
         public string SendWaitResponse(string command, string expected, long timeout = DEFAULT_TIMEOUT)
@@ -253,7 +256,7 @@ namespace KComm.Connections
         /// <summary>True when the unit's security is on, so a login is needed.</summary>
         public bool isSecure()
         {
-            return SendCommandWaitResponse("SECURITY", true, false).Trim() == "1";
+            return SendCommandWaitResponse("SECURITY", true, false).Trim() == "ON";
         }
 
         /// <summary>

@@ -69,7 +69,7 @@ namespace CSharpTests
         [Fact]
         public void The_connection_dialog_connects_logs_in_checks_the_model_and_shows_the_saved_choice_next_time()
         {
-            unit.state["SECUR"] = "1";
+            unit.state["SECUR"] = "ON";
             ConnectionDlg dlg = Dialog(false, udpPort);
             dlg.SetExpectModelName("SV-551");
 
@@ -90,7 +90,7 @@ namespace CSharpTests
             Assert.Equal(udpPort.ToString(), next.tb_udpPort.EditText);
 
             // A TCP connection keeps the saved UDP port.
-            unit.state["SECUR"] = "0";
+            unit.state["SECUR"] = "OFF";
             ConnectionDlg tcp = Dialog(true, tcpPort);
             AnswerDialogs(() => Connect(tcp));
             tcp.connect.Disconnect();
@@ -105,13 +105,13 @@ namespace CSharpTests
             Assert.Contains("Connection time out", AnswerDialogs(() => Connect(silent)));
             Assert.NotEqual(DialogResult.OK, silent.DialogResult);
 
-            unit.state["SECUR"] = "1";
+            unit.state["SECUR"] = "ON";
             ConnectionDlg secured = Dialog(true, tcpPort);
             Assert.Contains("Security is activated on this device.", AnswerDialogs(() => Connect(secured)));
             Assert.Equal(DialogResult.Cancel, secured.DialogResult);
             Assert.False(secured.connect.isConnected());
 
-            unit.state["SECUR"] = "0";
+            unit.state["SECUR"] = "OFF";
             ConnectionDlg other = Dialog(true, tcpPort);
             other.SetExpectModelName("VS-88");
             Assert.Contains("This program can't control the SV-551 device", AnswerDialogs(() => Connect(other)));

@@ -47,7 +47,7 @@ namespace CSharpTests
             int last = 0;
             c.FilePacketWasSend += (current, total, error) => last = error == null ? current : -1;
 
-            Assert.Contains("READY\r", c.SendWaitResponse("#LDMF " + file.Length + "," + crc + ",1\r", "READY\r", 5));
+            Assert.EndsWith("READY", c.SendWaitResponse("#LDMF " + file.Length + "," + crc + ",1\r", "READY\r", 5));
             string reply = c.SendFileWaitResponse(file);
 
             Assert.Contains("LDMF", reply);

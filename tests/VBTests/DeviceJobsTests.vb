@@ -95,7 +95,7 @@ Public Class DeviceJobsTests
             Assert.Empty(unit.files)
             Assert.True(CM("RestartDevice", conn, True))
             Assert.True(CM("TryConnectAfterRestart", conn))
-            unit.state("SECUR") = "1"
+            unit.state("SECUR") = "ON"
             conn.Connect()
             Assert.False(CM("DeviceFormat", conn))
         Finally
@@ -146,9 +146,12 @@ Public Class DeviceJobsTests
             Dim texts = Answering(Sub() Assert.Equal("", CM("ReadConfiguration", Nothing, "127.0.0.1", dir, dir & "\GL\TelvilorFiles\", bar)))
             Assert.Equal("Failed on reading configuration file from device : file corrupted or no file is loaded.", texts.Last())
 
-            unit.projectFile = IO.File.ReadAllBytes(CM("SaveProjectKPR", dir, dir & "\room.kpr"))
+            unit.projectFile = IO.File.ReadAllBytes(CM("SaveProjectKPR", dir, Path.Combine(dir, "room.kpr")))
+            ' As MainForm reads it: the address the master keeps from the unit.
+            Dim m = Master("SV-551")
+            m.MasterIP = "127.0.0.1"
             Dim read As String = Nothing
-            Assert.Empty(Answering(Sub() read = CM("ReadConfiguration", Nothing, "127.0.0.1", dir, dir & "\GL\TelvilorFiles\", bar)))
+            Assert.Empty(Answering(Sub() read = CM("ReadConfiguration", Nothing, m.MasterIP, dir, dir & "\GL\TelvilorFiles\", bar)))
             Assert.Equal(dir & "\Temp\room.kpr", read)
             Assert.Equal("cfg", IO.File.ReadAllText(Path.Combine(dir, "Temp", "room.cfg")))
         Finally

@@ -77,6 +77,13 @@ Public Class PanelJobsTests
             Run(nav, "DeleteNodeToolStripMenuItem_Click")
             Assert.Equal("", port.Description)
             Assert.DoesNotContain("Beamer", tree.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+
+            ' Deleting the auxiliary module leaves the master active.
+            tree.SelectedNode = tree.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "2 - RC-6")
+            Run(nav, "DeleteNodeToolStripMenuItem_Click")
+            Assert.Empty(master.ControlModules)
+            Assert.Same(master, nav.ActiveControlModule)
+            Assert.Same(master, CType(tree.SelectedNode.Tag, ProjectTreeItem).ControlModule)
         End Using
     End Sub
 
