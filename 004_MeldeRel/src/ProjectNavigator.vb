@@ -699,8 +699,7 @@ Public Class ProjectNavigator
                         tnChild.Text = cmChild.ToString
                     End If
                 Next
-                ' The master, whose node is the parent, becomes the active module.
-                Me.ActiveControlModule = Me._activeMasterController
+                ' Selecting the master's node (the parent) makes the master the active module.
                 Me.tvSiteByLocation.SelectedNode = tn.Parent
             End If
         End If
