@@ -197,7 +197,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub SendingGLWebPageToDeviceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendingGLWebPageToDeviceToolStripMenuItem.Click
         If ActiveMasterController Is Nothing OrElse Not EnsureConnected() Then Return
-        If TelvilorConfForGL Is Nothing Then TelvilorConfForGL = New StringBuilder()
+        Dim ksc As New KScript(ActiveMasterController, GLTelvilorFilesFolder, IsScriptSavingFlag)
+        ksc.ProducePortDefIniFile()
+        TelvilorConfForGL = ksc.GetTelvilorConfforGL()
         If KnetSetFile Is Nothing Then KnetSetFile = New StringBuilder()
         Dim files As New List(Of String)
         If ConnectionMethods.GeneratingWebFiles(KnetSetFile, TelvilorConfForGL, ActiveMasterController, mainDirectory, currentProjectFile, files) AndAlso SendFilesToDevice(files) Then

@@ -170,6 +170,10 @@ Public Class FrmMainMenuTests
             Assert.Contains("main.ksc", unit.files.Keys)
             Answering(Sub() Click(form, "SendingGLWebPageToDeviceToolStripMenuItem"), Sub(d) Press(d, "OK"))
             Assert.Equal(IO.File.ReadAllBytes(dir & "/GL/WebAccess/addIcon.png"), unit.files("addIcon.png"))
+            Dim conf As String = Text.Encoding.ASCII.GetString(unit.files("TelvilorConf.ini"))
+            Answering(Sub() Click(form, "SendingGLWebPageToDeviceToolStripMenuItem"), Sub(d) Press(d, "OK"))
+            Assert.Equal(conf, Text.Encoding.ASCII.GetString(unit.files("TelvilorConf.ini")))
+            Assert.Single(Text.RegularExpressions.Regex.Matches(conf, "\[Master_Settings:1\]"))
 
             Click(form, "DisconnectToolStripMenuItem1")
             Assert.False(form.IsDeviceConnected())
