@@ -491,8 +491,9 @@ namespace KCommDialogs
                     KMain.ErrorDialog.ShowDialog(this, "DHCP must be 0 or 1", true);
                     break;
                 default:
-                    // Any detail name without a case here throws out of the click handler.
-                    throw new Exception();
+                    // Any detail name without a case here is not sent to the device.
+                    KMain.ErrorDialog.ShowDialog(this, "This value cannot be set.", true);
+                    break;
             }
         }
 
