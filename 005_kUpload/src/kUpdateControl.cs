@@ -787,9 +787,9 @@ namespace kUpload
 
 				// The reply is scanned for substrings. "09" means the unit already holds this CRC,
 				// so the file is skipped and the sequence continues. "02" gets its own message.
-				// Any other ERR stops the sequence and raises UPLOAD_ERROR. errorOcurred stays
-				// true even on a skipped file, so later files still send but RunWorkerCompleted
-				// will not take the success path.
+				// Any other ERR stops the sequence and raises UPLOAD_ERROR. A skipped file clears
+				// errorOcurred again, so later files still send and RunWorkerCompleted takes the
+				// success path.
 				if (ans.Contains("ERR"))
 				{
 					errorOcurred = true;
@@ -797,6 +797,7 @@ namespace kUpload
 					{
 						errorMessage = "Same CRC";
                         Utils.writeToLogFile("SAME CRC");
+						errorOcurred = false;
 						sendNextFile();
 					}
 					else
@@ -943,6 +944,13 @@ namespace kUpload
 			{
 				Console.WriteLine("Worker exception: " + e.Error.ToString());
 				Utils.writeToLogFile("Worker exception: " + e.Error.ToString());
+				EnableControl = true;
+				errorMessage = e.Error.Message;
+
+				if (statusChanged != null)
+				{
+					this.statusChanged(this, EVENT_STATUS.UPLOAD_ERROR);
+				}
 			}
 			else if (_ErrorWasOcurred)
 			{
