@@ -157,8 +157,8 @@ namespace Telvilor.Internal.Configuration.Sections
 
             // Power query is turned off when either power command is missing or contains "N/A" in
             // any letter case, even if the section asks for it.
-            if (_onCommand == null || _onCommand.ToUpper().Contains("N/A") ||
-                _offCommand == null || _offCommand.ToUpper().Contains("N/A"))
+            if (string.IsNullOrEmpty(_onCommand) || _onCommand.ToUpper().Contains("N/A") ||
+                string.IsNullOrEmpty(_offCommand) || _offCommand.ToUpper().Contains("N/A"))
             {
                 _isPowerQuery = false;
             }
@@ -232,7 +232,7 @@ namespace Telvilor.Internal.Configuration.Sections
 
         public override int GetHashCode()
         {
-            return base.GetHashCode();
+            return GetPortId().ToUpper().GetHashCode();
         }
 
         #endregion
