@@ -31,8 +31,8 @@ namespace Telvilor.Internal.RCConfiguration.Controls
 
         /// <summary>
         /// Collects the LEDs from every panel whose ParentType is this class name and whose
-        /// ParentId equals this Id. The result is sorted with CompareByIds, which orders Ids as
-        /// text.
+        /// ParentId equals this Id. The result is sorted with CompareByIds, which orders integer
+        /// Ids by value.
         /// </summary>
         public List<Led> GetLeds(Panels panels)
         {

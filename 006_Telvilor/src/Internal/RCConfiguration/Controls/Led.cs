@@ -66,7 +66,7 @@ namespace Telvilor.Internal.RCConfiguration.Controls
                 return new ValidationResult(false, "Wrong or empty Id value. " + GetControlDescription());
             }
 
-            // The Id must parse as an integer, although sorting compares it as text.
+            // The Id must parse as an integer, so that sorting can compare it by value.
             try
             {
                 int.Parse(Id);
@@ -88,8 +88,8 @@ namespace Telvilor.Internal.RCConfiguration.Controls
         }
 
         /// <summary>
-        /// Null LEDs and null Ids sort first. Ids are compared as strings, so "10" sorts before
-        /// "9".
+        /// Null LEDs and null Ids sort first. Integer Ids are compared by value, so "9" sorts before
+        /// "10".
         /// </summary>
         public static int CompareByIds(Led led1, Led led2)
         {
@@ -115,6 +115,11 @@ namespace Telvilor.Internal.RCConfiguration.Controls
 
             if (id1 != null && id2 != null)
             {
+                int n1, n2;
+                if (int.TryParse(id1, out n1) && int.TryParse(id2, out n2))
+                {
+                    return n1.CompareTo(n2);
+                }
                 return id1.CompareTo(id2);
             }
 
