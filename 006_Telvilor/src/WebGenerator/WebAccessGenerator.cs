@@ -223,15 +223,16 @@ namespace Telvilor.WebGenerator
                     if (setting.ConfigurationFilePath != null && File.Exists(setting.ConfigurationFilePath))
                     {
                         DeviceXml slaveDev = RCXmlConfiguration.Load(setting.ConfigurationFilePath);
-                        controls.AddRange(slaveDev.GetAllControls());
+                        List<RCControl> slaveControls = slaveDev.GetAllControls();
+                        controls.AddRange(slaveControls);
 
-                        // The loop walks the whole accumulated list, so master controls and
-                        // earlier slaves' controls are copied again under each later slave's ID.
-                        foreach (RCControl control in controls)
+                        // The loop walks only this slave's controls, so each image is copied
+                        // once under this slave's ID.
+                        // The index counts images within this slave, so each copied image gets
+                        // its own name.
+                        int imageNumber = 0;
+                        foreach (RCControl control in slaveControls)
                         {
-                            // This is reset for every control, so each copied image is named with
-                            // index 0 and images under one ID overwrite each other.
-                            int imageNumber = 0;
                             if (control.GetType() == typeof(Image))
                             {
                                 if (File.Exists(((Image)control).FilePath))

@@ -209,10 +209,7 @@ namespace Telvilor.WebGenerator.Generators
                 }
                 else if (control.GetType() == typeof(PanelTitle))
                 {
-                    // A PanelTitle also bumps img_count, which shifts the index of every Image
-                    // after it.
                     html_ctrl = GeneratePanelTitle(control_id, control);
-                    img_count++;
                 }
 
                 int left = control.GetIntLeft();
