@@ -31,7 +31,10 @@ public class TelvilorTests
     [Fact]
     public void GenerateAndWriteWritesTheWholeSite()
     {
-        string ini = Ini();
+        // The keypad (a slave) gets two images: each is copied under the name that its page shows.
+        string keypad = Path.Combine(Path.GetTempPath(), "keypad_" + Path.GetRandomFileName() + ".xml"), image = "<Image filePath=\"" + Path.Combine(Data, "logo.png") + "\" Position=\"100,30\" Size=\"20,20\" />";
+        File.WriteAllText(keypad, File.ReadAllText(Path.Combine(Data, "keypad.xml")).Replace("</Panel>", "<Images>" + image + image + "</Images></Panel>"));
+        string ini = Ini(Path.Combine(Data, "keypad.xml"), keypad);
         var generator = new WebAccessGenerator();
         int percent = 0;
         generator.FileWriteCompleteEventHandler += (p, name) => percent = p;
@@ -50,6 +53,9 @@ public class TelvilorTests
         Assert.Contains("getLcd('1')", master);
         Assert.Contains("id=\"knob1led0\"", master);
         Assert.Contains("getValue('02', 'ADIN', '1', 'text", Page(ini, "slave2.htm"));
+        string[] images = Regex.Matches(Page(ini, "slave2.htm"), "src=\"(image02_\\d+\\.png)").Cast<Match>().Select(m => m.Groups[1].Value).Distinct().ToArray();
+        Assert.Equal(2, images.Length);
+        Assert.All(images, f => Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(ini), "out", f)), f));
         Assert.Contains("sendCommand('Serial:1:2', 'RS232_12_Default_Cmd_1')\" rel=\"%BUTTON_EN%\">Power On<", Page(ini, "device_Serial_1_2.htm"));
         Assert.Contains("Acme Player 2.0", Page(ini, "deviceList.htm"));
         Assert.Contains("\"127.0.0.1\"", Page(ini, "ethernetConfig.js"));
