@@ -208,11 +208,6 @@ namespace Telvilor.WebGenerator
 
                 WriteAllResourceFiles(folder, preview);
 
-                // The master's controls are the starting list, and each slave's controls are added
-                // to the same list.
-                DeviceXml dev = RCXmlConfiguration.Load(iniConfiguration.MasterSettings.ConfigurationFilePath);
-                List<RCControl> controls = dev.GetAllControls();
-
                 String id;
                 foreach (Internal.Configuration.Sections.SlaveSettings setting in _configuration.SlaveSettings)
                 {
@@ -223,15 +218,11 @@ namespace Telvilor.WebGenerator
                     if (setting.ConfigurationFilePath != null && File.Exists(setting.ConfigurationFilePath))
                     {
                         DeviceXml slaveDev = RCXmlConfiguration.Load(setting.ConfigurationFilePath);
-                        List<RCControl> slaveControls = slaveDev.GetAllControls();
-                        controls.AddRange(slaveControls);
 
-                        // The loop walks only this slave's controls, so each image is copied
-                        // once under this slave's ID.
-                        // The index counts images within this slave, so each copied image gets
-                        // its own name.
+                        // Each image of this slave is copied once under this slave's ID, numbered
+                        // from 0 within the slave, as its page numbers them.
                         int imageNumber = 0;
-                        foreach (RCControl control in slaveControls)
+                        foreach (RCControl control in slaveDev.GetAllControls())
                         {
                             if (control.GetType() == typeof(Image))
                             {
