@@ -75,6 +75,12 @@ Public Class ADIOTriggerPropertiesDialog
                 txtMin.Clear()
                 Exit Sub
             End If
+
+            If adiomode = ADIOMode.Between_Levels AndAlso minvalue > maxvalue Then
+                KMain.MessageDialog.ShowDialog(Me, "Lower value cannot exceed upper value: " & maxvalue.ToString, False)
+                txtMin.Clear()
+                Exit Sub
+            End If
         Catch
             txtMin.Clear()
             Exit Sub
