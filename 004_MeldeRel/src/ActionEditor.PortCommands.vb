@@ -344,10 +344,9 @@ Partial Public Class ActionEditor
         ElseIf cmd.CommandColor = 3 Then
             brush = Color.Green
         End If
-        Dim f As Font = Nothing
-        f = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular)
-
-        e.Graphics.DrawString(cmd.ToString(), f, New SolidBrush(brush), CSng(e.Bounds.X), CSng(e.Bounds.Y))
+        Using f As New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular), b As New SolidBrush(brush)
+            e.Graphics.DrawString(cmd.ToString(), f, b, CSng(e.Bounds.X), CSng(e.Bounds.Y))
+        End Using
         e.DrawFocusRectangle()
 
     End Sub
