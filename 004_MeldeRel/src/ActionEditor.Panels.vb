@@ -412,6 +412,8 @@ Partial Public Class ActionEditor
                         Next
                     End If
                 Next
+            Else
+                Exit Sub
             End If
         Else
             Dim cdlg As New KeypadColorDialog
@@ -460,6 +462,8 @@ Partial Public Class ActionEditor
                         Next
                     End If
                 Next
+            Else
+                Exit Sub
             End If
         End If
 
