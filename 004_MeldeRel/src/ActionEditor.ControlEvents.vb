@@ -100,10 +100,17 @@ Partial Public Class ActionEditor
                             If cmbLedsState.SelectedIndex = 0 Then
                                 bIsAllOff = True
                             End If
-                            ' SelectedIndex 0 and SelectedIndex 3 (3 - 1 = 2) only clear the icon
-                            ' and add no LedAction.
+                            ' SelectedIndex 0 and SelectedIndex 3 (3 - 1 = 2) clear the icon.
+                            ' SelectedIndex 3 adds no LedAction; SelectedIndex 0 (No Change)
+                            ' removes the stored one, once per ParentID.
                             If cmbLedsState.SelectedIndex = 0 Or cmbLedsState.SelectedIndex - 1 = 2 Then
                                 curLedControl.GuiControl.BottomLeftIcon = Nothing
+                                If bIsAllOff AndAlso curLedControl.Index = 1 Then
+                                    Dim ledAct As New LedAction()
+                                    ledAct.DeviceId = newControlModule.ID
+                                    ledAct.GroupKnobId = curLedControl.ParentID
+                                    _keypadAction.AddLedAction(ledAct, bIsAllOff)
+                                End If
                             Else
                                 ' Only the LED with Index 1 in each knob group carries the icon
                                 ' and the action, so one LedAction is recorded per ParentID. The
