@@ -33,7 +33,11 @@ Public Class AdvancedDeviceDetailsDlg
             ' A reply with no space has no word 1. The exception goes to the Catch, which shows
             ' the message and leaves any boxes already filled as they are.
             newmac = res.Split(" ")
-            txtMAC.Text = newmac(1)
+            If newmac.Length > 2 Then
+                txtMAC.Text = newmac(2)
+            Else
+                txtMAC.Text = newmac(1)
+            End If
             newmac.Initialize()
             res = ""
 
@@ -80,7 +84,7 @@ Public Class AdvancedDeviceDetailsDlg
             res = System.Text.Encoding.ASCII.GetString(buf)
             'if the command went OK                                
             Dim messages() As String = res.Split(" ")
-            If (messages(2).Contains("OK")) Then
+            If (messages.Length > 2 AndAlso messages(2).Contains("OK")) Then
                 txtMAC.Text = messages(1)
             End If
             ' Waits one second before the next write; the dialog does not respond meanwhile.
@@ -91,7 +95,7 @@ Public Class AdvancedDeviceDetailsDlg
             res = System.Text.Encoding.ASCII.GetString(buf)
             'if the command went OK                                
             messages = res.Split(" ")
-            If (messages(2).Contains("OK")) Then
+            If (messages.Length > 2 AndAlso messages(2).Contains("OK")) Then
                 txtSerialNum.Text = messages(1)
             End If
             System.Threading.Thread.Sleep(1000)
@@ -101,12 +105,13 @@ Public Class AdvancedDeviceDetailsDlg
             res = System.Text.Encoding.ASCII.GetString(buf)
             'if the command went OK
             messages = res.Split(" ")
-            If (messages(2).Contains("OK")) Then
+            If (messages.Length > 2 AndAlso messages(2).Contains("OK")) Then
                 txtModel.Text = messages(1)
             End If
             ' Re-reads all three values so the boxes show what the device now holds.
             getMac()
         Catch
+            MsgBox("Failed to set the values")
         End Try
     End Sub
 
