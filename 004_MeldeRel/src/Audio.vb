@@ -13,6 +13,16 @@ Public Class Audio
         Dim tempSetter As String
         Dim i As Integer = 0
 
+        Dim previousSettings As New AudioDetails
+        previousSettings.Mix = CurrentAudioSettings.Mix
+        previousSettings.LoudNess = CurrentAudioSettings.LoudNess
+        previousSettings.AudioLvl = CurrentAudioSettings.AudioLvl
+        previousSettings.Balance = CurrentAudioSettings.Balance
+        previousSettings.Bass = CurrentAudioSettings.Bass
+        previousSettings.Mid = CurrentAudioSettings.Mid
+        previousSettings.Treble = CurrentAudioSettings.Treble
+        previousSettings.Mute = CurrentAudioSettings.Mute
+
         ' The replies array is sized to match the command list, one entry per command slot.
         settersDetails = GetAudioCommandListForSet()
         ReDim settersReplay(settersDetails.Length() - 1)
@@ -42,6 +52,7 @@ Public Class Audio
             MsgBox("Audio settings successfully changed.")
 
         Catch
+            CurrentAudioSettings = previousSettings
             MsgBox("Can't change the audio settings,please check your device connections.")
 
         End Try
