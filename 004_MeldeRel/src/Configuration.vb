@@ -147,12 +147,6 @@ Public Class Configuration
                     Throw New Exception("Invalid CFG file")
                 End If
             End If
-            Dim trash = IO.File.OpenWrite(fileName + "-copy")
-            memst.WriteTo(trash)
-            trash.Flush()
-            trash.Close()
-            trash.Dispose()
-
             config = serializer.Deserialize(memst)
             memst.Close()
             memst.Dispose()
