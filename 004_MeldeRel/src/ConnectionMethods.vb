@@ -277,8 +277,8 @@ Module ConnectionMethods
     Public Function DownloadFile(ByVal url As String, ByVal GLTelvilorFilesFolder As String) As Boolean
         Try
             Dim request As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
-            Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
-            Dim stream As Stream = response.GetResponseStream()
+            Using response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
+            Using stream As Stream = response.GetResponseStream()
             ' VB array bounds are inclusive, so this holds 10,000,001 bytes; a longer response
             ' is read only up to that size.
             Dim buffer(10 * 1000 * 1000) As Byte
@@ -312,7 +312,10 @@ Module ConnectionMethods
             percentageReceived = bytesReceived * 100 / contentLength
             stream.Close()
             Directory.CreateDirectory(GLTelvilorFilesFolder & "\TempDownloading")
+            Array.Resize(buffer, bytesReceived)
             File.WriteAllBytes(GLTelvilorFilesFolder & "TempDownloading\projectFile.kpr", buffer)
+            End Using
+            End Using
 
         Catch ex As Exception
             KMain.MessageDialog.ShowDialog(ex.Message, False)
@@ -367,9 +370,8 @@ Module ConnectionMethods
                 Try
                     If File.Exists(ActiveMasterController.EDIDFiles(i)) Then
                         ' The target is _configPath followed directly by the file name, with
-                        ' no separator added. Copy does not overwrite, so an existing target
-                        ' throws and is reported.
-                        File.Copy(ActiveMasterController.EDIDFiles(i), _configPath & Path.GetFileName(ActiveMasterController.EDIDFiles(i)))
+                        ' no separator added. Copy overwrites an existing target.
+                        File.Copy(ActiveMasterController.EDIDFiles(i), _configPath & Path.GetFileName(ActiveMasterController.EDIDFiles(i)), True)
                         filenames.Add(_configPath & Path.GetFileName(ActiveMasterController.EDIDFiles(i)))
                         Continue For
                     Else
