@@ -87,7 +87,7 @@ Public Class ControlDevice
         End If
         ' Buttons are paired by position. An RGB difference counts only when both buttons at that
         ' index are configurable, so a fixed button may differ in lighting.
-        For i As Integer = 0 To buttons1.Length - 1
+        For i As Integer = 0 To Math.Min(buttons1.Length, buttons2.Length) - 1
             If buttons1(i).RGBEn <> buttons2(i).RGBEn And buttons1(i).Configurable And buttons2(i).Configurable Then
                 Return False
             End If
@@ -629,7 +629,12 @@ Public Class ControlDevice
         Dim xmlsr As New XmlSerializer(GetType(DeviceXml))
         ' FileMode.Open throws when the file does not exist.
         Dim fsStream As New FileStream(filename, FileMode.Open)
-        Dim xml As DeviceXml = CType(xmlsr.Deserialize(fsStream), DeviceXml)
+        Dim xml As DeviceXml = Nothing
+        Try
+            xml = CType(xmlsr.Deserialize(fsStream), DeviceXml)
+        Finally
+            fsStream.Close()
+        End Try
         'ver 2.0.5222.21831, get deviceXML
         _deviceXml = xml
         _model = xml.Model
@@ -648,7 +653,7 @@ Public Class ControlDevice
         _hasActionLimit = xml.HasActionLimit
         _hasScheduling = xml.HasScheduling 'ver 1.4.22.0
         _noBlink = xml.NoBlink
-        ' The stream is closed only after every field has been read.
+        ' The stream is already closed once deserialization ends; these calls have no further effect.
         fsStream.Close()
         fsStream.Dispose()
     End Sub
