@@ -462,11 +462,15 @@ Public Class ControlModule
         Dim startButton As Integer = 0
         Dim startKnob As Integer = 0
         Dim startGroupLabel As Integer = 0
+        Dim startLed As Integer = 0
 
         If _controlDevice.FrontPanel Is Nothing Then
             Exit Sub
         End If
 
+        For i As Integer = ctl.Controls.Count - 1 To 0 Step -1
+            ctl.Controls(i).Dispose()
+        Next
         ctl.Controls.Clear()
 
         For Each panel In _controlDevice.Panels
@@ -611,13 +615,14 @@ Public Class ControlModule
                             led.EnabledColor = Color.FromArgb(0, 255, 0)
                         End If
 
-                        ' LEDs are matched by their index within this panel, not by a running
-                        ' counter across panels.
-                        If cntori < Leds.Count Then
-                            led.Tag = Leds(cntori)
-                            Leds(cntori).Index = panel.Leds(cntori).Id
-                            Leds(cntori).GuiControl = led
+                        ' LEDs are matched by a running counter across panels, like the other
+                        ' elements.
+                        If startLed < Leds.Count Then
+                            led.Tag = Leds(startLed)
+                            Leds(startLed).Index = panel.Leds(cntori).Id
+                            Leds(startLed).GuiControl = led
                         End If
+                        startLed = startLed + 1
 
                         fp.Controls.Add(led)
 
@@ -641,7 +646,12 @@ Public Class ControlModule
             Return 0
         End If
         ' A Y of 0 starts a fresh view. Any other Y adds to what the container already holds.
-        If position.Y = 0 Then ctl.Controls.Clear()
+        If position.Y = 0 Then
+            For i As Integer = ctl.Controls.Count - 1 To 0 Step -1
+                ctl.Controls(i).Dispose()
+            Next
+            ctl.Controls.Clear()
+        End If
 
         For Each panel In _controlDevice.Panels
             If panel.PanelType.Contains("FrontPanel") Then
