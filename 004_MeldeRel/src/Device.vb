@@ -108,7 +108,7 @@ Public Class Device
     Public Function GetLatestRevision() As Revision
         Revisions.Sort()
         If (Revisions.Count > 0) Then
-            Return Revisions(Revisions.Count - 1)
+            Return Revisions(0)
         End If
         ' A device with no revisions has no latest revision.
         Return Nothing
