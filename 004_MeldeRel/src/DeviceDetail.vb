@@ -303,7 +303,7 @@ Public Class DeviceDetail
                                 newDevice.desc = ""
                             End If
                         Else
-                            result = receivedMsg.Split(CChar(" "))
+                            result = receivedMsg.Split(New Char() {CChar(" ")}, 2)
                             ' The description is the second comma field of the value. If there is
                             ' only one field, desc stays Nothing.
                             Dim resulta = result(1).Split(CChar(","))
