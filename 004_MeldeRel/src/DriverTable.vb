@@ -252,7 +252,7 @@ Public Class DriverTable
       End If
     Next
 
-    If (Not String.IsNullOrEmpty(txtCommandData.Text)) Then
+    If (txtCommandData.Visible AndAlso Not String.IsNullOrEmpty(txtCommandData.Text)) Then
       Dim currentBytes() As Byte = Nothing
 
       currentBytes = Drivers.GetInstance.MixList2Bytes(txtCommandData.Text, False)
