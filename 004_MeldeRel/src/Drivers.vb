@@ -497,6 +497,7 @@ Public Class Drivers
     ''' </summary>
     Public Function WriteAllDrivers(ByVal dirName As String) As Boolean
         Dim fileName As String
+        Dim allWritten As Boolean = True
 
         For itr As Integer = 0 To Vendors.Count - 1
             Dim devices As List(Of Device) = Vendors(itr).GetDevices()
@@ -511,12 +512,13 @@ Public Class Drivers
                 For itr3 As Integer = 0 To revisions.Count - 1
                     fileName = dirName + "\" & GetDriverFileName(Vendors(itr), devices(itr2), revisions(itr3)) & ".drv"
                     If Not WriteDriverFile(fileName, Vendors(itr), devices(itr2), revisions(itr3)) Then
+                        allWritten = False
                     End If
                 Next
             Next
         Next
 
-        Return True
+        Return allWritten
     End Function
 
     ''' <summary>
