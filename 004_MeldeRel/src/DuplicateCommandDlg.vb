@@ -10,8 +10,8 @@ Public Class DuplicateCommandDlg
     ''' fields, not with named DialogResult members.
     ''' </summary>
     Public Shared OVERWRITE_YES As Integer = 1
-    Public Shared OVERWRITE_YES_ALL As Integer = 2
-    Public Shared OVERWRITE_NO As Integer = 3
+    Public Shared OVERWRITE_YES_ALL As Integer = 3
+    Public Shared OVERWRITE_NO As Integer = 2
     Public Shared OVERWRITE_NO_ALL As Integer = 4
 
     ''' <summary>
