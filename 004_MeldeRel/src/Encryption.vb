@@ -173,6 +173,7 @@ Public Class Encryption
             Loop
 
         Catch e As Exception
+            Return False
         Finally
             If Not writer Is Nothing Then
                 writer.Close()
