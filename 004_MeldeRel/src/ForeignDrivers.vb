@@ -255,7 +255,7 @@ Module ForeignDrivers
                         commandName = String.Empty
                         If i >= 0 And j >= 0 And j > i Then
                             k = line.IndexOf(" ")
-                            If k > i Then
+                            If k > i And k <= j Then
                                 commandFunction = line.Substring(i, k - i)
                                 commandName = line.Substring(k + 1, j - k)
                             Else
@@ -372,7 +372,10 @@ Module ForeignDrivers
                         If i >= 0 And j >= 0 And j >= i Then
                             ' The period is in microseconds, so 1000000 divided by it is the
                             ' frequency: "25u" gives 40000.
-                            fd.IR_CarrierFrequency = 1000000 / TimeStringToNumber(line.Substring(i, j - i))
+                            Dim period As Double = TimeStringToNumber(line.Substring(i, j - i))
+                            If period <> 0 Then
+                                fd.IR_CarrierFrequency = 1000000 / period
+                            End If
                         End If
 
                     Case "CARRIER-DUTY-CYCLE"
@@ -503,7 +506,7 @@ Module ForeignDrivers
         Dim fd As New ForeignDriver
         Dim line As String
         Try
-            Dim sr As New StreamReader(fileName)
+            Using sr As New StreamReader(fileName)
             ' Lines before any marker, or a whole file without one, are read as format 2.
             _fileFormat = 2
             line = sr.ReadLine()
@@ -517,6 +520,7 @@ Module ForeignDrivers
             fd.FileName = Path.GetFileName(fileName)
             _foreignDriversList.Add(fd)
             sr.Close()
+            End Using
         Catch ex As Exception
             ' On any exception the driver is not added, and the caller then shows a second
             ' message.
