@@ -102,7 +102,9 @@ Public Class FrontPanelDeviceView
 					c = Color.FromArgb(&HB8, &HB8, &HB8)
 				End If
 
-				gf.Draw(g, New Pen(c, 2), gf, 5)
+				Using p As New Pen(c, 2)
+					gf.Draw(g, p, gf, 5)
+				End Using
 			Next
 
 			If _bottomLeftIcon IsNot Nothing Then
