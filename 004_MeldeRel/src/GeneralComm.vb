@@ -275,7 +275,7 @@ Public Module GeneralComm
         End Function
 
         Public Overrides Function Equals(obj As Object) As Boolean
-            If obj.ToString <> "PortMap" Then
+            If obj Is Nothing OrElse Not TypeOf obj Is PortMap Then
                 Return False
             End If
             Dim o As PortMap = obj
@@ -963,7 +963,7 @@ Public Module GeneralComm
             Next
         End Sub
         Public Sub SetAddress(ByVal index As Integer, ByVal value As Byte)
-            If (index < 1 Or index > 6) Then Return
+            If (index < 1 Or index > 4) Then Return
             _address(index - 1) = value
         End Sub
         Public Overrides Function ToString() As String
