@@ -16,6 +16,7 @@ Public Class GenericInputBox
 			' keeps its own value.
 			input = dlg.GetInput
 		End If
+		dlg.Dispose()
 		Return result
 	End Function
 
