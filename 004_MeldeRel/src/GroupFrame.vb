@@ -92,7 +92,10 @@ Public Class GroupFrame
             ' The text is centred and never wraps, so it sits in the gap.
             r1.Location = New PointF(p1.X, p1.Y - 8)
             r1.Size = New SizeF(.Width, 16)
-            g.DrawString(gf.Label, New Font("Arial", 10, FontStyle.Bold), p.Brush, r1, fmt)
+            Using labelFont As New Font("Arial", 10, FontStyle.Bold), labelBrush As Brush = p.Brush
+                g.DrawString(gf.Label, labelFont, labelBrush, r1, fmt)
+            End Using
+            fmt.Dispose()
 
             ' The left, bottom and right edges stop radius pixels short of each corner, where the
             ' arcs take over.
