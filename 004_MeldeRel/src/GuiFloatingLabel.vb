@@ -49,8 +49,10 @@ Public Class GuiFloatingLabel
         Dim textSize As SizeF = e.Graphics.MeasureString(displayedText, Me.Font)
         ' The replacement font stays on the control, so later paints keep Arial 8 even for shorter
         ' text.
-        If textSize.Width > txtBounds.Size.Width Then Me.Font = New Font("Arial", 8, FontStyle.Regular)
+        If textSize.Width > txtBounds.Size.Width AndAlso Not (Me.Font.Name = "Arial" AndAlso Me.Font.Size = 8 AndAlso Me.Font.Style = FontStyle.Regular) Then Me.Font = New Font("Arial", 8, FontStyle.Regular)
         'Draw text
         e.Graphics.DrawString(displayedText, Me.Font, TextBrush, txtBounds, StrFormat)
+        TextBrush.Dispose()
+        StrFormat.Dispose()
     End Sub
 End Class
