@@ -88,9 +88,11 @@ Public Class GuiGroupLabelLcd
         Me.ForeColor = Color.FromArgb(152, 203, 255)
 
         ' Three 1 pixel rectangles inset by 0, 1 and 2 make one 3 pixel frame.
-        g.DrawRectangle(New Pen(borderColor_), borderRect.X + 0, borderRect.Y + 0, borderRect.Width, borderRect.Height)
-        g.DrawRectangle(New Pen(borderColor_), borderRect.X + 1, borderRect.Y + 1, borderRect.Width - 2, borderRect.Height - 2)
-        g.DrawRectangle(New Pen(borderColor_), borderRect.X + 2, borderRect.Y + 2, borderRect.Width - 4, borderRect.Height - 4)
+        Using borderPen As New Pen(borderColor_)
+            g.DrawRectangle(borderPen, borderRect.X + 0, borderRect.Y + 0, borderRect.Width, borderRect.Height)
+            g.DrawRectangle(borderPen, borderRect.X + 1, borderRect.Y + 1, borderRect.Width - 2, borderRect.Height - 2)
+            g.DrawRectangle(borderPen, borderRect.X + 2, borderRect.Y + 2, borderRect.Width - 4, borderRect.Height - 4)
+        End Using
 
         'Draw number if necessary
         Dim labelText As String = String.Empty
@@ -114,7 +116,11 @@ Public Class GuiGroupLabelLcd
             Dim numberColor As Color = Globals.ColorOffset(Me.BackColor, 50)
             format.Alignment = StringAlignment.Center
             format.LineAlignment = StringAlignment.Center
-            g.DrawString(indexText, fnt, New SolidBrush(numberColor), rect, format)
+            Using numberBrush As New SolidBrush(numberColor)
+                g.DrawString(indexText, fnt, numberBrush, rect, format)
+            End Using
+            fnt.Dispose()
+            format.Dispose()
         End If
 
 
