@@ -234,6 +234,7 @@ Public Class GuiKeypadButton : Inherits Button
         ' inset.
         Dim gradientBrush As New Drawing2D.LinearGradientBrush(Me.ClientRectangle, fillColor1, fillColor2, 30.0F)
         g.FillRectangle(gradientBrush, rect)
+        gradientBrush.Dispose()
         'Draw shadow border
         For i As Integer = 0 To 3
             Dim bottomBorderShadowX As Integer = CInt(rect.X + 1 + i)
@@ -251,10 +252,12 @@ Public Class GuiKeypadButton : Inherits Button
                 shadowColor = _borderColorNormal
             End If
             'Draw shadow
-            g.DrawLine(New Pen(shadowColor), bottomBorderShadowX, topBorderShadowY, topBorderShadowX, topBorderShadowY)
-            g.DrawLine(New Pen(shadowColor), bottomBorderShadowX, topBorderShadowY, bottomBorderShadowX, bottomBorderShadowY)
-            g.DrawLine(New Pen(shadowColor), bottomBorderShadowX, bottomBorderShadowY, topBorderShadowX, bottomBorderShadowY)
-            g.DrawLine(New Pen(shadowColor), topBorderShadowX, topBorderShadowY, topBorderShadowX, bottomBorderShadowY)
+            Dim shadowPen As New Pen(shadowColor)
+            g.DrawLine(shadowPen, bottomBorderShadowX, topBorderShadowY, topBorderShadowX, topBorderShadowY)
+            g.DrawLine(shadowPen, bottomBorderShadowX, topBorderShadowY, bottomBorderShadowX, bottomBorderShadowY)
+            g.DrawLine(shadowPen, bottomBorderShadowX, bottomBorderShadowY, topBorderShadowX, bottomBorderShadowY)
+            g.DrawLine(shadowPen, topBorderShadowX, topBorderShadowY, topBorderShadowX, bottomBorderShadowY)
+            shadowPen.Dispose()
 
         Next
 
@@ -293,23 +296,31 @@ Public Class GuiKeypadButton : Inherits Button
         Dim textColor As Color = _textColor
         If Me.IsNumbered And String.IsNullOrEmpty(labelText) Then
             Dim fnt As New Font("Arial", 8, FontStyle.Bold)
+            Dim textBrush As New SolidBrush(textColor)
             ' The number is centred in the top-left quarter of the button.
             Dim textRect As New Rectangle(0, 0, Me.Width / 2, Me.Height / 2)
             Dim format As New StringFormat(StringFormatFlags.NoWrap Or StringFormatFlags.NoClip)
             format.Alignment = StringAlignment.Center
             format.LineAlignment = StringAlignment.Center
-            g.DrawString(indexText, fnt, New SolidBrush(textColor), textRect, format)
+            g.DrawString(indexText, fnt, textBrush, textRect, format)
+            textBrush.Dispose()
+            format.Dispose()
+            fnt.Dispose()
         End If
         'Draw the top-right number
         If _topRightIndex <> -1 Then
             Dim fnt As New Font("Arial", 9, FontStyle.Bold)
+            Dim textBrush As New SolidBrush(textColor)
             ' Right third of the width and top third of the height, 3 pixels down, e.g. width 60
             ' gives x 40 and width 20.
             Dim textRect As New Rectangle(2 * Me.Width / 3, 3, Me.Width / 3, Me.Height / 3)
             Dim format As New StringFormat(StringFormatFlags.NoWrap Or StringFormatFlags.NoClip)
             format.Alignment = StringAlignment.Center
             format.LineAlignment = StringAlignment.Center
-            g.DrawString(_topRightIndex.ToString(), fnt, New SolidBrush(textColor), textRect, format)
+            g.DrawString(_topRightIndex.ToString(), fnt, textBrush, textRect, format)
+            textBrush.Dispose()
+            format.Dispose()
+            fnt.Dispose()
         End If
 
         'Draw left and right icons
