@@ -123,11 +123,16 @@ Public Class GuiLed
         Dim borderRect As New Rectangle(x, y, w, h)
         If Me.IsActive Then
             'Draw the border for the LED that is on
-            g.FillEllipse(New SolidBrush(_borderColorHighlighted), borderRect)
+            Using borderBrush As New SolidBrush(_borderColorHighlighted)
+                g.FillEllipse(borderBrush, borderRect)
+            End Using
         Else
-            g.FillEllipse(New SolidBrush(Color.Black), borderRect)
+            Using borderBrush As New SolidBrush(Color.Black)
+                g.FillEllipse(borderBrush, borderRect)
+            End Using
         End If
         g.FillEllipse(bodyBrush, bodyRect)
+        bodyBrush.Dispose()
         'Draw number if necessary
         If Me.IsNumbered Then
             Dim font_ As New Font("Arial", 8, FontStyle.Bold)
@@ -143,9 +148,13 @@ Public Class GuiLed
                     Dim labelIndex As String = CType(Me.Tag, LedControl).Index
                     format.Alignment = StringAlignment.Center
                     format.LineAlignment = StringAlignment.Center
-                    g.DrawString(labelIndex, font_, New SolidBrush(textColor), textRect, format)
+                    Using textBrush As New SolidBrush(textColor)
+                        g.DrawString(labelIndex, font_, textBrush, textRect, format)
+                    End Using
                 End If
             End If
+            font_.Dispose()
+            format.Dispose()
         End If
         If _bottomLeftIcon IsNot Nothing Then
             ' The icon is placed one pixel up and left of the corner.
