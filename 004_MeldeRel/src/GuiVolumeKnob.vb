@@ -12,6 +12,7 @@ Public Class GuiVolumeKnob
     Private _pointerStartAngle As Integer = 250
     Private _pointerSweepAngle As Integer = 40
     Private _isNumbered As Boolean = False
+    Private Shared ReadOnly _lineImage As Image = My.Resources.potentiometerWPline
     Public Sub New()
         MyBase.new()
     End Sub
@@ -69,7 +70,9 @@ Public Class GuiVolumeKnob
         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         'Clear the back
-        g.FillRectangle(New SolidBrush(Me.BackColor), Me.ClientRectangle)
+        Using backBrush As New SolidBrush(Me.BackColor)
+            g.FillRectangle(backBrush, Me.ClientRectangle)
+        End Using
         Dim x As Integer = Me.ClientRectangle.X
         Dim y As Integer = Me.ClientRectangle.Y
         Dim w As Integer = Me.ClientRectangle.Width - 1
@@ -89,18 +92,23 @@ Public Class GuiVolumeKnob
         ' a solid blue outer disc, so only the ring stays gradient.
         Dim bodyBrush As New Drawing2D.LinearGradientBrush(borderRect, borderColor, bodyColor1, 30.0F)
         If Me.IsActive Then
-            g.FillEllipse(New SolidBrush(bodyActiveColor), borderRect)
+            Using activeBrush As New SolidBrush(bodyActiveColor)
+                g.FillEllipse(activeBrush, borderRect)
+            End Using
         Else
             g.FillEllipse(bodyBrush, borderRect)
         End If
         g.FillEllipse(bodyBrush, horizontalBodyRect)
+        bodyBrush.Dispose()
         ' The face is painted after the ring, so only a band of the ring remains visible.
-        g.FillEllipse(New SolidBrush(Color.White), bodyRect)
-        g.DrawEllipse(New Pen(New SolidBrush(borderColor)), borderRect)
-        g.DrawEllipse(New Pen(New SolidBrush(bodyShadowColor)), horizontalBodyRect)
+        g.FillEllipse(Brushes.White, bodyRect)
+        Using borderPen As New Pen(borderColor), shadowPen As New Pen(bodyShadowColor)
+            g.DrawEllipse(borderPen, borderRect)
+            g.DrawEllipse(shadowPen, horizontalBodyRect)
+        End Using
         ' The pointer image is stretched into the middle half, inset by 1/4 on each side.
         Dim lineRect As New Rectangle(x + w / 4, y + h / 4, w * 1 / 2, h * 1 / 2)
-        g.DrawImage(My.Resources.potentiometerWPline, lineRect)
+        g.DrawImage(_lineImage, lineRect)
 
         'Draw number if necessary
         If Me.IsNumbered Then
@@ -115,9 +123,13 @@ Public Class GuiVolumeKnob
                     Dim labelIndex As String = CType(Me.Tag, VolumeKnob).Index
                     format.Alignment = StringAlignment.Center
                     format.LineAlignment = StringAlignment.Center
-                    g.DrawString(labelIndex, font_, New SolidBrush(textColor), textRect, format)
+                    Using textBrush As New SolidBrush(textColor)
+                        g.DrawString(labelIndex, font_, textBrush, textRect, format)
+                    End Using
                 End If
             End If
+            font_.Dispose()
+            format.Dispose()
         End If
 
     End Sub
