@@ -28,7 +28,7 @@ Public Class KMacro
     ''' </summary>
     ''' <returns>True if the KMacro was sent, false - if the operation failed.</returns>
     Public Function SendCommands() As Boolean
-        Dim bRes As Boolean
+        Dim bRes As Boolean = True
         ProgressBar1.Visible = True
         ' Maximum * 0.1 is a Double rounded to Integer on assignment, e.g. Maximum 100 gives 10.
         ProgressBar1.Value = ProgressBar1.Maximum * 0.1
@@ -79,10 +79,16 @@ Public Class KMacro
                     For toggle = 1 To maxtoggle
                         Dim actionlist As List(Of BasicAction)
                         actionlist = CreateActionListByButtonTrigger(btntrg)
-                        ' bRes keeps only the last call's result. It stays False when there is no
-                        ' button trigger, which leads to the connection-error message below.
+                        ' The first failed call ends the upload. bRes stays True when there is no
+                        ' button trigger.
                         bRes = SendActionCommands(actionlist, btntrg, toggle)
+                        If Not bRes Then
+                            Exit For
+                        End If
                     Next
+                    If Not bRes Then
+                        Exit For
+                    End If
                     ' Sets progress to 40% of Maximum after each button trigger, overriding the
                     ' per-command increments.
                     ProgressBar1.Value = ProgressBar1.Maximum * 0.4
@@ -159,7 +165,7 @@ Public Class KMacro
         ' iActCounter numbers the sent actions from 1 within this toggle pass. It becomes the
         ' action slot in "#MACRO button,toggle,slot,length".
         Dim iActCounter As Integer = 0
-        Dim bRes As Boolean
+        Dim bRes As Boolean = True
         For j As Integer = 0 To actionList.Count - 1
             Dim act As BasicAction = actionList.Item(j)
             'current toggle of the action
@@ -249,7 +255,7 @@ Public Class KMacro
 
             End If
         Next
-        ' Stays False when no action matched this toggle.
+        ' Stays True when no action matched this toggle.
         Return bRes
 
     End Function
@@ -347,9 +353,9 @@ Public Class KMacro
                 Next
             Next
         Catch ex As Exception
-
+            _result.Add(ex.Message)
         End Try
-        ' An exception ends the check early, and only the entries found so far are returned.
+        ' An exception ends the check early and is returned as an entry, so the check fails.
         Return _result
 
     End Function
@@ -585,8 +591,7 @@ Public Class KMacro
     ''' <returns>True if the command was send to the device, false - if the operation failed.</returns>
     Private Function SendSerialSettingsForRC2() As Boolean
         ' Only the first RS232 port is configured, because the loop returns on its reply. With no
-        ' RS232 port the function ends without a Return and yields False, so SendCommands reports
-        ' a connection error.
+        ' RS232 port there is nothing to configure and the function returns True.
         For Each por As GeneralPort In masterController.Ports
             If por.PortType = PortsInfo.PortType.RS232 Then
                 Dim serport As SerPort = CType(por, SerPort)
@@ -629,6 +634,7 @@ Public Class KMacro
                 End If
             End If
         Next
+        Return True
     End Function
 
     ''' <summary>
@@ -662,6 +668,7 @@ Public Class KMacro
                         newarr(index) = CType(255, Byte)
                         newarr(index + 1) = CType(val \ 256, Byte)
                         newarr(index + 2) = CType(val Mod 256, Byte)
+                        i += 1
                     Else
                         ' Larger values are written as the marker 255 followed by the value times
                         ' 4 as a big-endian 16-bit number, e.g. 70 becomes 280, sent as 1, 24.
@@ -680,6 +687,7 @@ Public Class KMacro
             Next
             ' The caller's array is replaced only after the whole conversion; if an exception is
             ' raised the array stays as it was.
+            ReDim Preserve newarr(index - 1)
             IRCommandInTheOldFormat = newarr
         Catch ex As Exception
         End Try
