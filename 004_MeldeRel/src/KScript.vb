@@ -480,10 +480,9 @@ Public Class KScript
                             Dim cmdName As String = tableaction.DriversTableName & "_" & tableIndex.ToString()
                             ' tableIndex advances only for written commands, so the lines are
                             ' numbered 0, 1, 2 across usable commands. The Contains check keeps a
-                            ' table used by several actions from being written twice. It is a
-                            ' plain substring test, so a name found inside a longer one (for
-                            ' example "A_0" inside "AA_0") also counts as already present.
-                            If Not cmd.IsEmpty() AndAlso cmd.CommandTableUse AndAlso Not tempStringBuilder.ToString().Contains(cmdName) Then
+                            ' table used by several actions from being written twice. It matches
+                            ' the whole name at the start of a line.
+                            If Not cmd.IsEmpty() AndAlso cmd.CommandTableUse AndAlso Not tempStringBuilder.ToString().Contains(vbCrLf & cmdName & "=") Then
                                 tableCmdsCount += 1
                                 tableIndex += 1
                                 Dim line = cmdName & "=" & cmd.GetBytesDisplayAsDecimal()
@@ -731,6 +730,7 @@ Public Class KScript
                         newFormat(newIndex) = 255
                         newFormat(newIndex + 1) = CByte(duration \ 256)
                         newFormat(newIndex + 2) = CByte(duration Mod 256)
+                        i += 1
                     Else
                         duration = IRCommandInTheOldFormat(i)
                         duration = duration * 4
@@ -745,6 +745,7 @@ Public Class KScript
                     newIndex += 1
                 End If
             Next
+            ReDim Preserve newFormat(newIndex - 1)
             IRCommandInTheOldFormat = newFormat
         Catch ex As Exception
         End Try
@@ -2140,7 +2141,7 @@ Public Class KScript
             Next
             Dim querievariablename As String
             For Each query As QueryTrigger In listofqueries
-                querievariablename = query.PortAction.QueryName.Replace(" ", "_")
+                querievariablename = query.PortAction.QueryName.Replace(" ", "_").Replace("-", "_")
                 '1. If a Var change (done in the timer), send a query to the port
                 mltrig.Append("Execute_Whenever(" & GetQueryToRunVar(query) & "==1)" & vbCrLf)
                 ' While another query holds the mutex, the run flag stays 1 and the send waits for
@@ -2171,7 +2172,7 @@ Public Class KScript
             'comm err - by timer
             For Each query As QueryTrigger In listofqueries
                 If query.HasCommErr = True Then
-                    querievariablename = query.PortAction.QueryName.Replace(" ", "_")
+                    querievariablename = query.PortAction.QueryName.Replace(" ", "_").Replace("-", "_")
                     ' WaitPeriod is in seconds. Example: WaitPeriod 2 with NumRetries 3 resends
                     ' every 2000 ms up to three times, then frees the mutex and runs the
                     ' comm-error triggers.
@@ -2881,7 +2882,7 @@ Public Class KScript
             Dim result As String
             ' Must give the same name as GetQueryActiveVar for the matching query trigger. The
             ' Execute_Every block polls only while this variable is 1.
-            Dim qvar As String = QUERY_ACTIVE_CONST & querycommand.QueryName.Replace(" ", "_") & "_" & querycommand.PortAddress.ToString().Replace(":", "_")
+            Dim qvar As String = QUERY_ACTIVE_CONST & querycommand.QueryName.Replace(" ", "_").Replace("-", "_") & "_" & querycommand.PortAddress.ToString().Replace(":", "_")
             result = CStr(IIf((querycommand.IsOn = True), "1", "0"))
             Return qvar & " = " & result
         End Function
