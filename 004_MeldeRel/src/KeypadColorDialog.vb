@@ -142,10 +142,10 @@ Public Class KeypadColorDialog
                         pcColor = KMain.KStyle.getRGBColor(&H99FF)
                     Case 1
                         deviceColor = Color.FromArgb(0, 0, &HBF)
-                        pcColor = KMain.KStyle.getRGBColor(&H66E0FF)
+                        pcColor = KMain.KStyle.getRGBColor(&H66C2FF)
                     Case 2
                         deviceColor = Color.FromArgb(0, 0, &H5F)
-                        pcColor = KMain.KStyle.getRGBColor(&HB3F0FF)
+                        pcColor = KMain.KStyle.getRGBColor(&HB3E0FF)
                 End Select
             Case 2
                 Select Case row
