@@ -69,6 +69,7 @@ Public Class LabelAction
         Me.GroupLabelLcd = other.GroupLabelLcd
         Me.GroupLabelText = other.GroupLabelText
         Me.LblActionType = other.LblActionType
+        Me.DateTimeSettings = other.DateTimeSettings
     End Sub
 
     Public Overrides Function Duplicate() As BasicAction
