@@ -54,5 +54,7 @@ Public Class LabelForButton
         rect.Size = New SizeF(Width, Height)
 
         e.Graphics.DrawString(lineText, Font, b, rect, strFormat)
+        strFormat.Dispose()
+        b.Dispose()
     End Sub
 End Class
