@@ -26,7 +26,9 @@ Public Class LargeFaceButton
 
 		' LargeText is drawn over the normal button painting, from the top-left in the button's
 		' Font and ForeColor. NoClip lets the text run past the button's bounds.
-		gr.DrawString(LargeText, Font, New SolidBrush(ForeColor), New Rectangle(0, 0, Width, Height), New StringFormat(StringFormatFlags.NoClip))
+		Using brush As New SolidBrush(ForeColor), format As New StringFormat(StringFormatFlags.NoClip)
+			gr.DrawString(LargeText, Font, brush, New Rectangle(0, 0, Width, Height), format)
+		End Using
 
 	End Sub
 
