@@ -183,7 +183,7 @@ Public Class LoadFWUpgrade
         End If
 
         ReDim Preserve ResultBytes(0 To CommSocket._serialPort.BytesToRead - 1)
-        ResultCount = CommSocket._serialPort.Read(ResultBytes, 0, CommSocket._serialPort.BytesToRead)
+        ResultCount = CommSocket._serialPort.Read(ResultBytes, 0, ResultBytes.Length)
         ' Setting flag releases whichever wait loop is spinning on DoEvents. Every wait in this
         ' form depends on this tick seeing bytes, so Timer1 must be enabled before those loops
         ' start.
@@ -351,9 +351,9 @@ Public Class LoadFWUpgrade
             If cmbxMachineID.Text <> "" Then
                 If OpenFileDialog1.FileName <> "" Then
                     Dim slave As Integer = MachineNum
+                    Dim FN As FileStream = Nothing
                     Try
-                        Dim FN As FileStream
-                        FN = New FileStream(OpenFileDialog1.FileName, IO.FileMode.Open)
+                        FN = New FileStream(OpenFileDialog1.FileName, IO.FileMode.Open, IO.FileAccess.Read)
                         Dim length As Integer = FN.Length
 
                         Dim CMD As String
@@ -467,6 +467,7 @@ Public Class LoadFWUpgrade
                                 While flag = False
                                     System.Windows.Forms.Application.DoEvents()
                                     If Now > TimeOut Then
+                                        StringResult = ""
                                         Exit While
                                     End If
                                 End While
@@ -594,7 +595,7 @@ Public Class LoadFWUpgrade
                             End While
                             ' Only a reply naming FC-29 continues; otherwise the run ends with no
                             ' message.
-                            If StringResult.Contains("FC-29") Then
+                            If StringResult IsNot Nothing AndAlso StringResult.Contains("FC-29") Then
                                 TimeOut = Now().AddSeconds(10)
                                 CMDUpgrade = "#UPGRADE" + vbCr
                                 CommSocket._serialPort.Write(CMDUpgrade)
@@ -637,21 +638,23 @@ Public Class LoadFWUpgrade
                                         If Not (saveTo = "") Then
                                             ' File.Delete does nothing when the file is absent.
                                             ' File.Copy does not overwrite, so an existing
-                                            ' NewFirmware.kbn throws, and the empty Catch leaves
-                                            ' lblInfo unchanged.
+                                            ' NewFirmware.kbn throws, and the Catch reports the
+                                            ' failure in lblInfo.
                                             File.Delete(saveTo + "firmware.kbn")
                                             File.Copy(OpenFileDialog1.FileName, saveTo + "NewFirmware.kbn")
 
                                             lblInfo.Text = "Firmware upgrade successfully done,please safely remove the device."
                                             Me.Show()
                                         End If
-                                    Catch
+                                    Catch ex As Exception
+                                        lblInfo.Text = "Firmware upgrade failed please try again."
                                     End Try
                                 End If
                             End If
                         End If
 
                     Catch ex As Exception
+                        If FN IsNot Nothing Then FN.Close()
                         MsgBox(ex.ToString)
                     End Try
 
@@ -712,6 +715,7 @@ Public Class LoadFWUpgrade
                     S.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, False)
                     If System.Text.Encoding.ASCII.GetString(result).Contains("OK") Then
                         ProgressBar1.Value = ProgressBar1.Maximum
+                        S.Close()
                         Return True
                     Else
                         Threading.Thread.Sleep(50)
@@ -723,6 +727,7 @@ Public Class LoadFWUpgrade
 
         End While
 
+        S.Close()
         Return False
 
     End Function
