@@ -178,7 +178,7 @@ Public Class LoadFirmwareUpgrade
         If CommSocket._serialPort.IsOpen = False Then Exit Sub
         If CommSocket._serialPort.BytesToRead > 0 Then
             ReDim Preserve Buf(CommSocket._serialPort.BytesToRead - 1)
-            ReadBytesCount = CommSocket._serialPort.Read(Buf, 0, CommSocket._serialPort.BytesToRead)
+            ReadBytesCount = CommSocket._serialPort.Read(Buf, 0, Buf.Length)
             flag = True
             ' Receiving also pushes the shared deadline forward: 10 s for an auxiliary unit, 30 s
             ' otherwise. A loop that reuses TimeOut without setting it again waits against this
@@ -348,8 +348,9 @@ Public Class LoadFirmwareUpgrade
                     If MachineNum > 0 Then
                         If OpenFileDialog1.FileName <> "" Then
                             Dim boardAddress As Integer = MachineNum
+                            Dim fstrm As FileStream = Nothing
                             Try
-                                Dim fstrm As New FileStream(OpenFileDialog1.FileName, FileMode.Open)
+                                fstrm = New FileStream(OpenFileDialog1.FileName, FileMode.Open, FileAccess.Read)
                                 If fstrm.Length Mod 2 <> 0 Then
 
                                 End If
@@ -480,11 +481,12 @@ Public Class LoadFirmwareUpgrade
                                         While flag = False
                                             Application.DoEvents()
                                             If Now > TimeOut Then
+                                                StringResult = ""
                                                 GoTo NoAnswer
                                             End If
                                         End While
-' Both a reply and a timeout continue here. The outcome is judged only by StringResult, which on
-' timeout still holds the last reply received before.
+' Both a reply and a timeout continue here. The outcome is judged only by StringResult, which is
+' emptied on timeout.
 NoAnswer:
 
                                         If StringResult IsNot Nothing Then
@@ -559,7 +561,7 @@ NoAnswer1:
                                                         ProgressBar1.Value = ProgressBar1.Maximum - 5
                                                         lblLeftTime.Text = "Uploading ..." & vbNewLine & ProgressBar1.Value.ToString & "% Completed"
 
-                                                        If lstOptionalDevices.SelectedItems.Contains("Master") And Not IsMasterMachineDisconnected Then
+                                                        If lstOptionalDevices.SelectedItem.Contains("Master") And Not IsMasterMachineDisconnected Then
                                                             frmMain.ReconnectDevice()
                                                         End If
 
@@ -581,7 +583,7 @@ NoAnswer1:
 
                                                     Else
 
-                                                        If lstOptionalDevices.SelectedItems.Contains("Auxiliary") Then
+                                                        If lstOptionalDevices.SelectedItem.Contains("Auxiliary") Then
                                                             CommSocket._serialPort.Write(cCloseBytes, 0, cCloseBytes.Length) 'CLOSE UPGRADE
                                                             Try
                                                                 CommSocket._serialPort.Close()
@@ -632,10 +634,7 @@ NoAnswer1:
                                         End If
                                     End While
 NoAnswer2:
-                                    ' If nothing has been received since the form was created,
-                                    ' StringResult is Nothing here. The resulting exception is
-                                    ' shown by the Catch at the end.
-                                    If StringResult.Contains("FC-29") Then
+                                    If StringResult IsNot Nothing AndAlso StringResult.Contains("FC-29") Then
                                         TimeOut = Now.AddSeconds(10)
                                         open = "#UPGRADE" & Chr(13)
                                         CommSocket._serialPort.Write(open)
@@ -677,14 +676,15 @@ NoResponse:
                                                     ' File.Delete does not throw when firmware.kbn is
                                                     ' absent. File.Copy throws if NewFirmware.kbn
                                                     ' already exists, and that or any other failure is
-                                                    ' swallowed here with no message.
+                                                    ' shown in a message below.
                                                     File.Delete(dirName + "firmware.kbn")
                                                     File.Copy(OpenFileDialog1.FileName, dirName + "NewFirmware.kbn")
                                                     MsgBox("Firmware upgrade successfully done,please safely remove the device.")
                                                     LoadFirmwareUpgrade_Load(Nothing, Nothing)
                                                 End If
 
-                                            Catch
+                                            Catch ex As Exception
+                                                MsgBox(ex.ToString)
                                             End Try
 
                                         End If
@@ -697,6 +697,8 @@ NoResponse:
                                 ' firmware file from the FileStream above.
                                 MsgBox(ex.ToString)
 
+                            Finally
+                                If fstrm IsNot Nothing Then fstrm.Close()
                             End Try
                         Else
                             lblInfo.Text = "Please select the file for the upgrade process"
@@ -704,9 +706,11 @@ NoResponse:
                     Else
                         lblInfo.Text = "Please select the device for upgrade process"
                     End If
+                Else
+                    Return
                 End If
-                ' This cleanup runs once the file name has passed IsValidFileName. It runs whether
-                ' the user answered Yes or No to the warning, and also after any exception shown
+                ' This cleanup runs once the file name has passed IsValidFileName. It runs only when
+                ' the user answered Yes to the warning, and also after any exception shown
                 ' above. It always ends by disconnecting the device in frmMain.
                 lblLeftTime.Visible = False
                 ProgressBar1.Visible = False
@@ -762,6 +766,7 @@ NoResponse:
 
                     If Encoding.ASCII.GetString(bufferReceive).Contains("OK") Then
                         ProgressBar1.Value = ProgressBar1.Maximum
+                        LClient.Close()
                         Return True
                     Else
                         Thread.Sleep(50)
@@ -771,6 +776,7 @@ NoResponse:
                 Continue While
             End Try
         End While
+        LClient.Close()
         Return False
     End Function
 
@@ -870,7 +876,7 @@ NoResponse:
             If CommSocket._serialPort.BytesToRead > 0 Then
 
                 Dim buf(CommSocket._serialPort.BytesToRead - 1) As Byte
-                CommSocket._serialPort.Read(buf, 0, CommSocket._serialPort.BytesToRead)
+                CommSocket._serialPort.Read(buf, 0, buf.Length)
                 Stringreturn = Encoding.ASCII.GetString(buf)
 
                 ' The reply to "#" must carry the unit count between the first "~" and the next
@@ -906,7 +912,7 @@ NoResponse:
                     Call SyncSleep(1)
                     If CommSocket._serialPort.BytesToRead > 0 Then
                         Dim buf(CommSocket._serialPort.BytesToRead - 1) As Byte
-                        CommSocket._serialPort.Read(buf, 0, CommSocket._serialPort.BytesToRead)
+                        CommSocket._serialPort.Read(buf, 0, buf.Length)
                         Stringreturn = Encoding.ASCII.GetString(buf)
                         ' The model is the second space-separated word of the reply. Auxiliary
                         ' entries drop its last two characters, while the Master entry keeps it
@@ -932,7 +938,7 @@ NoResponse:
                 If CommSocket._serialPort.BytesToRead > 0 Then
 
                     Dim buf(CommSocket._serialPort.BytesToRead - 1) As Byte
-                    CommSocket._serialPort.Read(buf, 0, CommSocket._serialPort.BytesToRead)
+                    CommSocket._serialPort.Read(buf, 0, buf.Length)
                     Stringreturn = Encoding.ASCII.GetString(buf)
 
                     Dim tempAddr As String() = Stringreturn.Split(" ")
@@ -946,11 +952,16 @@ NoResponse:
             Catch ex As Exception
             End Try
             lblInfo.ForeColor = Color.Green
-            ' This throws when no unit answered. The empty Catch then leaves lblInfo at
-            ' "Connecting .....".
+            ' This throws when no unit answered. The Catch then closes the port and reports it.
             lblInfo.Text = "Connected to " & lstOptionalDevices.Items.Item(0).ToString
         Catch
-
+            Try
+                If CommSocket._serialPort.IsOpen = True Then CommSocket.GetInstance.CloseCOM()
+            Catch ex As Exception
+            End Try
+            lblInfo.ForeColor = Color.Red
+            lblInfo.Text = "Device is not answering"
+            btnStart.Enabled = False
         End Try
 
 
@@ -1036,7 +1047,9 @@ NoResponse:
             lblInfo.ForeColor = Color.Green
             lblInfo.Text = "Connected to " & lstOptionalDevices.Items.Item(0).ToString
         Catch
-
+            lblInfo.ForeColor = Color.Red
+            lblInfo.Text = "Device is not answering"
+            btnStart.Enabled = False
         End Try
     End Sub
 
