@@ -446,9 +446,9 @@ Partial Public Class MainForm
         Next
         ''copy the driversTree.xml file to the kcs folder
         Try
-            ' File.Copy does not overwrite, so an existing driversTree.xml in the folder is kept.
-            ' That error, like a missing source or folder, is swallowed.
-            File.Copy(mainDirectory & "\driversTree.xml", fileName & "\driversTree.xml")
+            ' File.Copy overwrites, so an existing driversTree.xml in the folder is replaced.
+            ' Any error, like a missing source or folder, is swallowed.
+            File.Copy(mainDirectory & "\driversTree.xml", fileName & "\driversTree.xml", True)
         Catch ex As Exception
 
         End Try
