@@ -440,6 +440,7 @@ Partial Public Class MainForm
                 pnlPreparing.Visible = False
                 lblConnection.Text = "Generating files ..."
 
+                RemoveHandler KUpdateCtl.e_eventHasOcurred, AddressOf KUpdateCtlEventHasOcurred
                 AddHandler KUpdateCtl.e_eventHasOcurred, AddressOf KUpdateCtlEventHasOcurred
                 KUpdateCtl.IsResetNoWait = True
                 ' Upload progress and completion arrive through KUpdateCtl events handled by
@@ -463,8 +464,8 @@ Partial Public Class MainForm
 
                 SetTime(currentConnection)
                 Dim macroSender As New KMacro(currentConnection, DriverManager.Drivers.getInstance, _activeMasterController, progressBar1, retValMsg, retVal)
-                macroSender.SendCommands()
-                macroSender.SendSpecialMacros()
+                retVal = macroSender.SendCommands()
+                retVal = macroSender.SendSpecialMacros() And retVal
 
                 If Not retVal Then
                     ErrorDialog.ShowDialog(Me, "Write configuration process failed." + vbCr + vbCr + "Error details :" + vbCr + retValMsg, True)
@@ -474,7 +475,9 @@ Partial Public Class MainForm
                 ' branch after the restart.
                 If ConnectionMethods.RestartDevice(currentConnection, False) Then
                     connectToolStripMenuItem_Click(Nothing, Nothing)
-                    MessageDialog.ShowDialog(Me, "Write Configuration", "Writing configuration process was successful", MessageDialog.MessageBoxButtons.OK, False)
+                    If retVal Then
+                        MessageDialog.ShowDialog(Me, "Write Configuration", "Writing configuration process was successful", MessageDialog.MessageBoxButtons.OK, False)
+                    End If
                 Else
                     ErrorDialog.ShowDialog(Me, "Communication Error, please restart the device and try again.", True)
                 End If
@@ -528,14 +531,17 @@ Partial Public Class MainForm
             Return
         End If
 
-        ' Any exception from loading or from removing TempDownloading is swallowed. The form is
-        ' re-enabled below in either case.
+        ' An exception from loading is reported; one from removing TempDownloading is swallowed.
+        ' The form is re-enabled below in either case.
         Try
             LoadKPR(fileName)
             progressBar1.Value = progressBar1.Maximum
-            Directory.Delete(GLTelvilorFilesFolder & "\" & "TempDownloading", True)
+            Try
+                Directory.Delete(GLTelvilorFilesFolder & "\" & "TempDownloading", True)
+            Catch
+            End Try
         Catch ex As Exception
-
+            ErrorDialog.ShowDialog(Me, "Read configuration failed - " & ex.Message, True)
         End Try
         Me.Enabled = True
         progressBar1.Visible = False
