@@ -102,12 +102,15 @@ Partial Public Class MainForm
                                     Exit For
                                 End If
                             Catch
+                            Finally
+                                key.Close()
                             End Try
                         End If
                         If isExistUsb Then
                             Exit For
                         End If
                     Next
+                    rk.Close()
                     If Not isExistUsb Then
                         usbDriverFrom.ShowDialog()
                         ShowUsbDriverMsg = Globals.ShowUsbDriverMsg
