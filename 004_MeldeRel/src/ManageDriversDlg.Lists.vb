@@ -144,6 +144,7 @@ Partial Public Class ManageDriversDlg
                     Drivers.GetInstance().GroupList.Add("Power")
                 End If
 
+                cmbxGroupName.Items.Clear()
                 For Each Group In Drivers.GetInstance().GroupList
                     cmbxGroupName.Items.Add(Group)
                 Next
@@ -335,15 +336,15 @@ Partial Public Class ManageDriversDlg
             btnDuplicateSerCommand.Enabled = True
         End If
 
-        ' Up is enabled only when the selection is not the first item. Down is enabled while the
-        ' index is below Count - 1; with 3 items, index 2 disables it and index 1 enables it.
+        ' Up is enabled only when the selection is not the first item. Down is enabled while an item
+        ' is selected and its index is below Count - 1; with 3 items, index 2 disables it and index 1 enables it.
         If lstSerialCommands.SelectedIndex > 0 Then
             btnUpSerCommand.Enabled = True
         Else
             btnUpSerCommand.Enabled = False
         End If
 
-        If lstSerialCommands.SelectedIndex < (lstSerialCommands.Items.Count - 1) Then
+        If lstSerialCommands.SelectedIndex <> -1 AndAlso lstSerialCommands.SelectedIndex < (lstSerialCommands.Items.Count - 1) Then
             btnDownSerCommand.Enabled = True
         Else
             btnDownSerCommand.Enabled = False
