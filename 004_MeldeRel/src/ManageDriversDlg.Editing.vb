@@ -284,7 +284,7 @@ Partial Public Class ManageDriversDlg
             End If
 
             ' Exit when user presses 'Cancel' or when input is legal
-        Loop While ((result = DialogResult.OK AndAlso Not IsLegalTableName(input, checkIllegalFileCharacters)) Or String.IsNullOrEmpty(input))
+        Loop While (result = DialogResult.OK AndAlso (Not IsLegalTableName(input, checkIllegalFileCharacters) Or String.IsNullOrEmpty(input)))
 
         ' True is returned only for OK with a non-empty name that passed IsLegalTableName.
         If (result <> DialogResult.OK Or String.IsNullOrEmpty(input)) Then
@@ -658,7 +658,8 @@ Partial Public Class ManageDriversDlg
 
     Private Sub UpdateQuryes()
         If (lstRevisions.SelectedIndex = -1) Then
-            lblDeviceName.Text = ""
+            lblRevisionName.Text = ""
+            lstQueries.Items.Clear()
             Return
         End If
         Dim revision As Revision = DirectCast(lstRevisions.SelectedItem, Revision)
@@ -781,10 +782,13 @@ Partial Public Class ManageDriversDlg
     End Sub
 
     Private Sub LoadCurrentCommandData()
-        If (lstSerialCommands.SelectedIndex = -1) Then
+        If (lstSerialCommands.SelectedIndex = -1 And lstIRCommands.SelectedIndex = -1) Then
             txtCommandData.Text = ""
         Else
             Dim command = DirectCast(lstSerialCommands.SelectedItem, Command)
+            If (command Is Nothing) Then
+                command = DirectCast(lstIRCommands.SelectedItem, Command)
+            End If
             Dim bytesVector As Byte() = Nothing
             Dim dataStr As String = ""
 
