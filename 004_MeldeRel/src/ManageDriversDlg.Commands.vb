@@ -575,7 +575,7 @@ Partial Class ManageDriversDlg
             Return
         End If
         revision.SerialSettings.DataBits = CType(cmbSerialDataBits.SelectedItem, Byte)
-
+        RefreshUnsupportedSerialSettings()
     End Sub
 
     ''' <summary>
@@ -621,6 +621,7 @@ Partial Class ManageDriversDlg
         End If
 
         revision.SerialSettings.StopBits = CType(cmbSerialStopBits.SelectedItem, Byte)
+        RefreshUnsupportedSerialSettings()
     End Sub
 
     ''' <summary>
@@ -679,7 +680,7 @@ Partial Class ManageDriversDlg
         Dim readPoint As Integer
         Dim bytesRead As Integer
 
-        ' The buffer has 801 elements, and each Read is capped at BytesToRead.
+        ' The buffer has 801 elements, and each Read is capped at BytesToRead and the buffer size.
         buffer = New Byte(800) {}
 
         ' recevedCounter counts reads within a single tick only.
@@ -695,15 +696,15 @@ Partial Class ManageDriversDlg
         ' before the timer is enabled.
         While (CommSocket._serialPort.BytesToRead > 0) And Not (StringResult.Contains("OK" & vbCrLf))
             readPoint = bytesCounter
-            bytesCounter += CommSocket._serialPort.BytesToRead
+            bytesRead = CommSocket._serialPort.Read(buffer, 0, Math.Min(CommSocket._serialPort.BytesToRead, buffer.Length))
+            bytesCounter += bytesRead
             ' ReDim takes an upper bound, so temp holds bytesCounter + 1 elements. For example,
             ' after reads of 12 and then 8 bytes, temp has 21 elements and the received data sits
             ' in 0..19.
             ReDim Preserve temp(bytesCounter)
-            bytesRead = CommSocket._serialPort.Read(buffer, 0, CommSocket._serialPort.BytesToRead)
             Array.ConstrainedCopy(buffer, 0, temp, readPoint, bytesRead)
 
-            StringResult = StringResult + System.Text.Encoding.ASCII.GetString(buffer)
+            StringResult = StringResult + System.Text.Encoding.ASCII.GetString(buffer, 0, bytesRead)
             TimeOut = Now.AddSeconds(10)
             recevedCounter += 1
         End While
@@ -752,6 +753,8 @@ Partial Class ManageDriversDlg
             'relogin
             If Not (Secure.Login(GeneralComm.AdminPass)) Then
                 lblIrRederStatus.Text = "Authentication failed please reconnect device"
+                btnReadIr.BackColor = Color.FromArgb(233, 233, 233)
+                Exit Sub
             End If
 
             ' Clearing the input buffer keeps stale bytes out of the reply that is checked for
