@@ -311,12 +311,12 @@ Partial Public Class ManageDriversDlg
         End If
         Dim newName As String = TableName
         If ReadTableString("Rename Table", "Rename", newName, MAX_COMMAND_NAME_LENGTH, False, newName) And Not String.IsNullOrEmpty(newName) Then
-            ' This comparison is case-sensitive and the duplicate search is not. Renaming
-            ' "vol" to "Vol" therefore reports that the name already exists.
+            ' This comparison is case-sensitive and the duplicate search is not. A change in
+            ' case only, such as "vol" to "Vol", therefore skips the duplicate search.
             If String.Compare(newName, TableName) = 0 Then
                 Exit Sub
             End If
-            If lstTables.FindStringExact(newName) <> -1 Then
+            If String.Compare(newName, TableName, True) <> 0 AndAlso lstTables.FindStringExact(newName) <> -1 Then
                 MsgBox("Table name already exists!", MsgBoxStyle.Critical)
                 Exit Sub
             End If
@@ -324,6 +324,8 @@ Partial Public Class ManageDriversDlg
             lstTables.Items.Remove(lstTables.SelectedItem)
             lstTables.Items.Add(newName)
             lstTables.SelectedIndex = lstTables.Items.Count - 1
+        Else
+            Exit Sub
         End If
         Dim Commands As List(Of Command) = CurRevision.GetTableCommands(TableName)
         For Each cmd As Command In Commands
@@ -356,6 +358,7 @@ Partial Public Class ManageDriversDlg
         d.TableName = lstTables.SelectedItem
         d.CurrentRevision = lstRevisions.SelectedItem
         d.ShowDialog()
+        d.Dispose()
     End Sub
 
     ''' <summary>
@@ -506,7 +509,10 @@ Partial Public Class ManageDriversDlg
         Dim cFont As Font = Nothing
         ' A new font and brush are created for every item drawn.
         cFont = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular)
-        e.Graphics.DrawString(Command.ToString, cFont, New SolidBrush(Color), e.Bounds.X, e.Bounds.Y)
+        Using itemBrush As New SolidBrush(Color)
+            e.Graphics.DrawString(Command.ToString, cFont, itemBrush, e.Bounds.X, e.Bounds.Y)
+        End Using
+        cFont.Dispose()
         e.DrawFocusRectangle()
 
     End Sub
