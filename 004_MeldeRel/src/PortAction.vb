@@ -54,6 +54,7 @@ Public Class PortAction
         ' The byte array is shared with the source, so changing an element shows in both.
         Me.DriversCommandBytes = other.DriversCommandBytes
         Me.DriverManufacturer = other.DriverManufacturer
+        Me.DriverDeviceType = other.DriverDeviceType
         Me.DriverModel = other.DriverModel
         Me.DriverRevision = other.DriverRevision
         ' The address is cloned, so editing the copy's address leaves the source unchanged.
