@@ -16,6 +16,7 @@ Public Class PortManager
     Private _activeControlModule As ControlModule = Nothing
     Private _activeMasterController As MasterController = Nothing
     Private CopiedActionList As New List(Of BasicAction)
+    Private rowToolTips As New List(Of ToolTip)
 
 #End Region
 
@@ -71,7 +72,16 @@ Public Class PortManager
     ''' </summary>
     Private Sub RefreshPortsManagerView(ByVal cm As ControlModule)
         ' Cleared before the Nothing check so a Nothing module leaves the panel empty.
+        Dim oldControls(tblPortsView.Controls.Count - 1) As Control
+        tblPortsView.Controls.CopyTo(oldControls, 0)
         tblPortsView.Controls.Clear()
+        For Each oldControl As Control In oldControls
+            oldControl.Dispose()
+        Next
+        For Each oldToolTip As ToolTip In rowToolTips
+            oldToolTip.Dispose()
+        Next
+        rowToolTips.Clear()
 
         If cm Is Nothing Then
             Exit Sub
@@ -167,6 +177,7 @@ Public Class PortManager
             toolTipMainDisplay.IsBalloon = True
             toolTipMainDisplay.ShowAlways = True
             toolTipMainDisplay.SetToolTip(header, "Selected port for main display in Web Access and Site-CTRL")
+            rowToolTips.Add(toolTipMainDisplay)
         End If
         For i As Integer = 0 To cm.Ports.Count - 1
             tb.RowCount = tb.RowCount + 1
@@ -316,6 +327,7 @@ Public Class PortManager
                     toolTipMainDisplay.IsBalloon = True
                     toolTipMainDisplay.ShowAlways = True
                     toolTipMainDisplay.SetToolTip(mainport, "Selected port for main display in Web Access and Site-CTRL")
+                    rowToolTips.Add(toolTipMainDisplay)
                 ElseIf TypeOf p Is AdioPort Then
                     Dim threshold As New Button
                     threshold.Tag = p
@@ -454,20 +466,21 @@ Public Class PortManager
     End Sub
 
     ''' <summary>
-    ''' Stores the volume type on the master controller and rebuilds the knob list under the same
-    ''' rules as the view. Expects the knob combo to be the next control after the volume combo.
+    ''' Stores the volume type on the shown module and rebuilds the knob list under the same
+    ''' rules as the view. The knob combo, when the row has one, is the next control after the volume combo.
     ''' </summary>
     Private Sub HandleVolumeSelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         If sender Is Nothing OrElse Not TypeOf (sender) Is ComboBox Then Exit Sub
         Dim cmbx As ComboBox = CType(sender, ComboBox)
         If cmbx.SelectedIndex = 0 Then
-            ActiveMasterController.VolumeControlType = "Analog"
+            ActiveControlModule.VolumeControlType = "Analog"
         Else
-            ActiveMasterController.VolumeControlType = "Digital"
+            ActiveControlModule.VolumeControlType = "Digital"
         End If
         Dim cmbKnobs As ComboBox = Nothing
         Dim tb As TableLayoutPanel = CType(cmbx.Parent, TableLayoutPanel)
-        cmbKnobs = CType(tb.GetNextControl(cmbx, True), ComboBox) ' Indication for the next index
+        cmbKnobs = TryCast(tb.GetNextControl(cmbx, True), ComboBox) ' Indication for the next index
+        If cmbKnobs Is Nothing Then Exit Sub
         cmbKnobs.Items.Clear()
         If TypeOf ActiveControlModule Is MasterController Then
             For Each dev As ControlModule In ActiveMasterController.ControlModules()
@@ -1012,7 +1025,7 @@ Public Class PortManager
         If port.Properties.IsInput Then
             Dim tb As TableLayoutPanel = CType(chbox.Parent, TableLayoutPanel)
             Dim knob As Control = tb.GetNextControl(tb.GetNextControl(chbox, True), True)
-            knob.Enabled = Not chbox.Checked
+            If knob IsNot Nothing AndAlso knob.Tag Is port Then knob.Enabled = Not chbox.Checked
 
         End If
         port.Properties.SetDefaultThreshold()
@@ -1052,6 +1065,7 @@ Public Class PortManager
         ' Expected row order: mode combo, pull-up box, Clear, then Threshold.
         Dim pullupchbox As CheckBox = CType(tb.GetNextControl(cmbBx, True), CheckBox)
         Dim knob As Control = tb.GetNextControl(tb.GetNextControl(pullupchbox, True), True)
+        If knob IsNot Nothing AndAlso knob.Tag IsNot port Then knob = Nothing
         ' Triggers are invalidated only when the direction flips between input and output; analog
         ' and digital input are both inputs.
         Dim invalidateTriggers As Boolean = False
@@ -1062,14 +1076,14 @@ Public Class PortManager
             port.Properties.IsPullup = False
             pullupchbox.Enabled = False
             pullupchbox.Checked = False
-            knob.Enabled = False
+            If knob IsNot Nothing Then knob.Enabled = False
         Else
             port.Properties.Isdigital = True
             pullupchbox.Enabled = True
             pullupchbox.Checked = True
             If cmbBx.Text.Contains("Input") Then
                 If Not port.Properties.IsInput Then invalidateTriggers = True
-                knob.Enabled = False
+                If knob IsNot Nothing Then knob.Enabled = False
                 ' A new digital input starts with pull-up on, so its Threshold button starts
                 ' disabled.
                 port.Properties.IsPullup = True
@@ -1078,7 +1092,8 @@ Public Class PortManager
                 If port.Properties.IsInput Then invalidateTriggers = True
                 port.Properties.IsInput = False
                 port.Properties.IsPullup = False
-                knob.Enabled = False
+                pullupchbox.Checked = False
+                If knob IsNot Nothing Then knob.Enabled = False
             End If
         End If
         ' The threshold is reset on every mode change.
