@@ -75,6 +75,7 @@ Public Class ProjectNavigator
         _activeControlModule = activecontrol
         Dim ptreeNode As TreeNode = AddProjectTreeItem(_activeProjectTree.Root.Nodes(0).TreeNode, activeMasterController)
         Dim active As TreeNode = Nothing
+        Dim selectedTn As TreeNode = ptreeNode
         ' IDs are renumbered before any item node is built, so the nodes are produced from the
         ' final IDs.
         activeMasterController.FixSlavesIds()
@@ -91,7 +92,7 @@ Public Class ProjectNavigator
             active = AddProjectTreeItem(ptreeNode, cm)
 
             If cm.ID = activecontrol.ID Then
-                ptreeNode = active
+                selectedTn = active
             End If
             For Each port In cm.Ports
                 If Not String.IsNullOrEmpty(port.Description) Then
@@ -100,7 +101,7 @@ Public Class ProjectNavigator
             Next
         Next
         tvSiteByLocation.ExpandAll()
-        tvSiteByLocation.SelectedNode = ptreeNode
+        tvSiteByLocation.SelectedNode = selectedTn
     End Sub
 
     Public Sub PopulateProjectTreeView()
@@ -318,7 +319,7 @@ Public Class ProjectNavigator
             ' The button is enabled when any of the capacity checks passes.
             If TypeOf item.ControlModule Is MasterController And (Not item.ControlModule.ControlDevice.SlaveType = ControlDevice.DeviceSlaveType.ControlOnlyNoSlave) Then
                 'Check to see if within limits
-                If (ActiveMasterController.CanAddSlave() Or ActiveMasterController.CanAddIRIn() Or ActiveMasterController.CanAddVirtual()) Then AddNodeToolStripButton.Enabled = True
+                If (ActiveMasterController.CanAddSlave() Or ActiveMasterController.CanAddIRIn() Or ActiveMasterController.CanAddVirtual()) Then AddNodeToolStripButton.Enabled = True Else AddNodeToolStripButton.Enabled = False
             Else
                 AddNodeToolStripButton.Enabled = False
             End If
@@ -404,6 +405,7 @@ Public Class ProjectNavigator
                             If Not controller Is Nothing Then
                                 _activeMasterController.ControlModules.Add(controller)
                                 _activeMasterController.FixSlavesIds()
+                                controller.InitPorts()
                                 ptn = AddProjectTreeItem(Me.tvSiteByLocation.SelectedNode, controller)
                             End If
                         Else
@@ -656,9 +658,8 @@ Public Class ProjectNavigator
         Dim tnParent As TreeNode = tn.Parent
 
         Dim projectTNode As ProjectTreeNode = DirectCast(tn.Tag, ProjectTreeNode)
-        ' The last entry of the location path is read before any removal and is used as the node's
-        ' index in its parent view collection.
-        Dim idx As Integer = projectTNode.TreeLocationId()(projectTNode.TreeLocationId().Count - 1)
+        ' The node's index in its parent view collection is read before any removal.
+        Dim idx As Integer = tn.Index
         If TypeOf (projectTNode) Is ProjectTreeDevice Then
             Dim treeItem As ProjectTreeItem = tnParent.Tag
             For Each p As GeneralPort In treeItem.ControlModule.Ports
@@ -826,20 +827,20 @@ Public Class ProjectNavigator
             fd.FileName = module_.ControlDevice.FileName
             If fd.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' When the target is the source path, the file goes through a temporary copy and
-                ' ends with the same content. Copy errors are ignored in both branches.
+                ' ends with the same content. Copy errors are reported in both branches.
                 If xmlPath = fd.FileName Then
                     Try
                         File.Copy(xmlPath, fd.FileName & ".tmp", True)
                         File.Delete(xmlPath)
                         File.Move(fd.FileName & ".tmp", fd.FileName)
                     Catch ex As Exception
-                        'Do nothing
+                        ErrorDialog.ShowDialog(Me, "Failed to export device xml " & ex.Message, True)
                     End Try
                 Else
                     Try
                         File.Copy(xmlPath, fd.FileName, True)
                     Catch ex As Exception
-                        'Do nothing
+                        ErrorDialog.ShowDialog(Me, "Failed to export device xml " & ex.Message, True)
                     End Try
                 End If
             End If
@@ -864,9 +865,12 @@ Public Class ProjectNavigator
 
                 Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(DeviceXml))
                 Dim fs As New FileStream(xmlPath, FileMode.Open)
-                Dim dxml As DeviceXml = CType(serializer.Deserialize(fs), DeviceXml)
-                vdp._deviceXml = dxml
-                fs.Close()
+                Try
+                    Dim dxml As DeviceXml = CType(serializer.Deserialize(fs), DeviceXml)
+                    vdp._deviceXml = dxml
+                Finally
+                    fs.Close()
+                End Try
 
                 If vdp.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     ' The edited device is saved under its Model name, which can differ from the
@@ -1021,8 +1025,8 @@ Public Class ProjectNavigator
 
         connectDlg.connect = connect
         connectDlg.enableConnectionType(True, True, True, False)
-        connectDlg.ShowDialog()
         connectDlg.onlyAdminIfSecure = True
+        connectDlg.ShowDialog()
         connect = connectDlg.connect
         connectDlg.ShowErrors = False
 
@@ -1035,6 +1039,8 @@ Public Class ProjectNavigator
                 If MessageDialog.ShowDialog(Me, "Setting K-NET™ ID", "Set " & ActiveControlModule.ToString & " to K-NET™ ID: " & ActiveControlModule.ID.ToString & Environment.NewLine & "Device will restart to complete the process", 1, True) = Windows.Forms.DialogResult.OK Then
                     ' The module's project ID is written as the device's K-NET ID.
                     ConnectionMethods.SetKnetID(ActiveControlModule.ID, connect, Me.Parent.Parent)
+                Else
+                    connect.Disconnect()
                 End If
 
             Else
