@@ -122,16 +122,7 @@ Public Class QueryDetails
             lblLampAlertsHelp.Visible = False
             lblPowerAlertsHelp.Visible = False
             grpExpectedResult.Visible = True
-            'Build empty list
-            lstviewQueryTable.Items.Clear()
-            ' Rows loaded above are discarded, so query types other than POWER and LAMP_HOUR
-            ' always start from an empty table.
-            For count As Integer = 0 To 14
-                Dim setupTimesBar As New ListViewItem("")
-                setupTimesBar.SubItems.Add("")
-                setupTimesBar.SubItems.Add("")
-                lstviewQueryTable.Items.Add(setupTimesBar)
-            Next
+            ' Rows loaded above are kept for query types other than POWER and LAMP_HOUR.
             tabAlerts.Show()
         End If
         txtMaxLampHour.Text = queryToLoad._maxLampHour
@@ -744,6 +735,7 @@ Public Class QueryDetails
             ProcessCommandData(sender)
         Else
             txtStopValue.MaxLength = 5
+            txtStopValue.BackColor = Color.FromName("Window")
             Panel1.Visible = False
         End If
 
