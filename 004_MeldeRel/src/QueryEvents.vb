@@ -369,9 +369,10 @@ Public Class QueryEvents
             'Enable the results selection after query was selected
             PanelResults.Enabled = True
             PanelCommErr.Enabled = False
-            ' Cleared before stored triggers are loaded so that a previous query's no-match choice
-            ' does not carry over.
+            ' Cleared before stored triggers are loaded so that a previous query's no-match and
+            ' comm-error choices do not carry over.
             CheckBoxElseTrigger.Checked = False
+            CheckBoxCommErr.Checked = False
         End If
 
         'Add Query results to check boxes
