@@ -79,8 +79,8 @@ Partial Public Class Revision
             ' This is Revision's own shared field, read by SameCommand. It must be set right
             ' before each Find.
             TestName = Cmd.GetName()
-            Dim OldCmd As Command = Commands.Find(AddressOf SameCommand)
-            ' The group is updated on any name match, even if the types differ or the user
+            Dim OldCmd As Command = Commands.Find(Function(c) SameCommand(c) AndAlso c.IsIR = Cmd.IsIR)
+            ' The group is updated on any match of name and type, even if the user
             ' declines to overwrite.
             If Not Cmd.CommandGroup Is Nothing And Not OldCmd Is Nothing Then
                 OldCmd.CommandGroup = Cmd.CommandGroup
