@@ -89,7 +89,7 @@ Public Class ScheduleTrigger
             If _schedules Is Nothing Then
                 Return "Schedule trigger"
 			End If
-			Return "Schedule trigger: " & Description
+			Return "Schedule trigger: " & _schedules.Count.ToString() & " schedule(s)"
 		End If
 		Return Description
 	End Function
