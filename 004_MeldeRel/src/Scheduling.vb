@@ -75,9 +75,9 @@ Public Class Scheduling : Inherits KMain.KDialog
         Me.ActiveMasterController.Triggers.GetScheduledTriggers(_scheduleTriggers)
         For Each st As ScheduleTrigger In _scheduleTriggers
             cmbxActiveMacro.Items.Add(st)
-            ' Matching uses Contains, so a trigger whose name merely includes the active name also
-            ' matches. The last match in list order wins.
-            If (Not _activeTrigger Is Nothing) AndAlso st.MacroName.Contains(_activeTrigger.MacroName) Then
+            ' Matching needs an exact, case-sensitive name match. The last match in list order
+            ' wins.
+            If (Not _activeTrigger Is Nothing) AndAlso st.MacroName.Equals(_activeTrigger.MacroName) Then
                 cmbxActiveMacro.SelectedItem = st
             End If
 
@@ -137,8 +137,8 @@ Public Class Scheduling : Inherits KMain.KDialog
         End If
 
         ' DayOfTheWeekTemp is Nothing only until a checkbox is first toggled. After that, clearing
-        ' every box gives an empty list, which passes this check.
-        If DayOfTheWeekTemp Is Nothing Then
+        ' every box gives an empty list, which this check also rejects.
+        If DayOfTheWeekTemp Is Nothing OrElse DayOfTheWeekTemp.Count = 0 Then
             KMain.MessageDialog.ShowDialog(Me, "Please enter the day of the week for this task.", False)
         Else
             Dim ltItem As New ListViewItem(task.ActiveMacro.Description)
@@ -264,7 +264,7 @@ Public Class Scheduling : Inherits KMain.KDialog
                 st.Schedules.Clear()
 
                 For Each t As ScheduleTask In _scheduleTaskList
-                    ' Unlike the Contains match on load, this needs an exact, case-sensitive name
+                    ' Like the match on load, this needs an exact, case-sensitive name
                     ' match.
                     If t.ActiveMacro.MacroName.Equals(st.MacroName) Then
                         st.Schedules.Add(t)
@@ -290,7 +290,10 @@ Public Class Scheduling : Inherits KMain.KDialog
                     drone.BackColor = defaultColor
                 Next
                 Dim ti As ScheduleTask = lstviewST.SelectedItems(0).Tag
-                cmbxActiveMacro.FindStringExact(ti.ActiveMacro.Description)
+                Dim foundIndex As Integer = cmbxActiveMacro.FindStringExact(ti.ActiveMacro.Description)
+                If foundIndex >= 0 Then
+                    cmbxActiveMacro.SelectedIndex = foundIndex
+                End If
                 txtDesc.Text = ti.Description
                 ' Keeps the picker's current date and replaces only the time, with seconds set to
                 ' 0.
