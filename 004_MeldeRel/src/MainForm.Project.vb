@@ -370,7 +370,11 @@ Partial Public Class MainForm
         ' archive and the name shown in the title bar.
         mainCFGName = Path.GetFileNameWithoutExtension(filename)
         Dim tempFolder As String = GLDir & "\TelvilorTempFolder"
-        SimpleUnzip.UnzipDirectory(filename, tempFolder)
+        Try
+            SimpleUnzip.UnzipDirectory(filename, tempFolder)
+        Catch
+            ' A damaged archive extracts no .cfg, so the load below fails and says so.
+        End Try
         Try
             Dim infoTxt As String = IO.File.ReadAllText(tempFolder & "\info.txt")
             ' info.txt is expected to read like "name=Room.cfg". The text after the first "=" is

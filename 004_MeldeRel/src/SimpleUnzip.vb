@@ -13,6 +13,7 @@ Public Module SimpleUnzip
                 Next
             End Using
         Catch exc1 As Exception
+            Throw
         End Try
     End Sub
 
