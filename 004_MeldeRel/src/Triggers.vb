@@ -98,6 +98,7 @@ Public Class Triggers
             g.Dispose()
         End If
 
+        measureFont.Dispose()
         Return boundsRectangle
     End Function
 
@@ -128,6 +129,7 @@ Public Class Triggers
             Dim nodeFont As Font = Nothing
             nodeFont = New Font(FontFamily.GenericSansSerif, 8.25, FontStyle.Underline)
             e.Graphics.DrawString(node.Text, nodeFont, textBrush, e.Bounds.X, e.Bounds.Y)
+            nodeFont.Dispose()
         Else
             Dim trigger As BasicTrigger
             trigger = node.Tag
@@ -142,7 +144,12 @@ Public Class Triggers
             Else
                 e.Graphics.DrawString(trigger.ToString, showActionsListFont, textBrush, e.Bounds.X, e.Bounds.Y)
             End If
+            moduleNameFont.Dispose()
+            showActionsListFont.Dispose()
         End If
+
+        textBrush.Dispose()
+        backgroundBrush.Dispose()
     End Sub
 
     ''' <summary>
