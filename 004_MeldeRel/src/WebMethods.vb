@@ -209,7 +209,7 @@ Public Sub GenerateTelvilorConfFileForGlobalLogic(ByRef TelvilorConfForGL As Str
 
             'Requirement 22,24,9
             slaveStr += "[Device_Ports:" & controlModule.ID.ToString() & "]" & vbCrLf
-            For Each port In ActiveMasterController.Ports
+            For Each port In controlModule.Ports
                 If TypeOf (port) Is AdioPort Then
                     Dim adioPort = CType(port, AdioPort)
                     Dim adioPortStr = "ADIO Mode "
