@@ -40,7 +40,10 @@ Public Class WorkingDirectoryDlg
         ' An empty box skips saving: the stored folder and workingDirectory stay as they were, yet
         ' the dialog still closes with OK.
         If Not String.IsNullOrEmpty(txtWorkingDirectory.Text) Then
-            SetWorkingDirectory(txtWorkingDirectory.Text, workingDirectory)
+            If Not SetWorkingDirectory(txtWorkingDirectory.Text, workingDirectory) Then
+                MessageDialog.ShowDialog(Me, "The working directory could not be set", False)
+                Return
+            End If
         End If
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
@@ -58,7 +61,7 @@ Public Class WorkingDirectoryDlg
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         Dim path As String = txtWorkingDirectory.Text
-        Dim dlg As New FolderBrowserDialog()
+        Using dlg As New FolderBrowserDialog()
 
         dlg.Description = "Please select a working directory"
         dlg.RootFolder = Environment.SpecialFolder.Desktop
@@ -72,6 +75,7 @@ Public Class WorkingDirectoryDlg
         If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtWorkingDirectory.Text = dlg.SelectedPath
         End If
+        End Using
     End Sub
 
     Private Sub WorkingDirectoryDlg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -107,8 +111,9 @@ Public Class WorkingDirectoryDlg
     ''' <param name="path">The path to the new working folder.</param>
     ''' <returns>True for success, false for failure.</returns>
     Public Function SetWorkingDirectory(ByVal path As String, ByRef maindirectory As String) As Boolean
-        Dim keyTemp As RegistryKey
-        Dim keyMain As RegistryKey
+        Dim keyTemp As RegistryKey = Nothing
+        Dim keyMain As RegistryKey = Nothing
+        Dim keyCompany As RegistryKey = Nothing
 
         Try
             If Not Directory.Exists(path) Then
@@ -121,13 +126,13 @@ Public Class WorkingDirectoryDlg
                 Return False
             End If
 
-            keyTemp = keyMain.CreateSubKey("Telvilor")
+            keyCompany = keyMain.CreateSubKey("Telvilor")
 
-            If keyTemp Is Nothing Then
+            If keyCompany Is Nothing Then
                 Return False
             End If
 
-            keyTemp = keyTemp.CreateSubKey("Telvilor K-Config2")
+            keyTemp = keyCompany.CreateSubKey("Telvilor K-Config2")
             If keyTemp Is Nothing Then
                 Return False
             End If
@@ -159,6 +164,16 @@ Public Class WorkingDirectoryDlg
             End If
         Catch ex As Exception
             Return False
+        Finally
+            If keyTemp IsNot Nothing Then
+                keyTemp.Close()
+            End If
+            If keyCompany IsNot Nothing Then
+                keyCompany.Close()
+            End If
+            If keyMain IsNot Nothing Then
+                keyMain.Close()
+            End If
         End Try
 
         Return True
