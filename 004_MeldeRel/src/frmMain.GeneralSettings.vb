@@ -370,7 +370,6 @@ Partial Public Class frmMain
                     counter = counter + 1
                     sendstr(counter) = adminpassCmd
                     isAdminPassowrdChanged = True
-                    GeneralComm.AdminPass = generalSettingsDetails.adminPass
                 Else
                     MsgBox("Invalid admin password value,@ or # character is not a valid value, please try again.")
                     Exit Sub
@@ -460,6 +459,9 @@ Partial Public Class frmMain
                         updatedDetails.netMask = generalSettingsDetails.netMask
                         updatedDetails.mac = generalSettingsDetails.mac
                         isGeneralSettingsChanged = True
+                        If isAdminPassowrdChanged AndAlso sendstr(i) = adminpassCmd Then
+                            GeneralComm.AdminPass = generalSettingsDetails.adminPass
+                        End If
 
                         ' The follow-up work runs only after the last command is acknowledged.
                         If i = counter Then
@@ -641,6 +643,7 @@ TryPing:
                     If (Encoding.ASCII.GetString(data).Contains("OK")) Then
 
                         ProgressBarDetails.Value = ProgressBarDetails.Maximum
+                        s.Close()
                         Return True
                     End If
 
@@ -652,6 +655,7 @@ TryPing:
 
         End While
         ' False means the deadline passed without an "OK" reply.
+        s.Close()
         Return False
 
     End Function
