@@ -272,7 +272,7 @@ Public Class CommSocket
             End While
             ReDim Preserve disFile(_serialPort.BytesToRead)
             bCount = _serialPort.BytesToRead
-            _serialPort.Read(disFile, 0, _serialPort.BytesToRead)
+            _serialPort.Read(disFile, 0, disFile.Length)
             rep = Encoding.ASCII.GetString(disFile)
             If (rep.Contains("OK") = False And Not rep.Equals("~")) Then
                 Return False
@@ -288,7 +288,7 @@ Public Class CommSocket
         If _serialPort.BytesToRead > 0 Then
             ReDim Preserve disFile(_serialPort.BytesToRead)
             bCount = _serialPort.BytesToRead
-            _serialPort.Read(disFile, 0, _serialPort.BytesToRead)
+            _serialPort.Read(disFile, 0, disFile.Length)
             rep = Encoding.ASCII.GetString(disFile)
         End If
         If rep.Contains("ERR") Then
