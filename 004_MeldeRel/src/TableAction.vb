@@ -29,6 +29,7 @@ Public Class TableAction
         Me.Type = ActionType.Table
         Me.DriversTableName = other.DriversTableName
         Me.DriverManufacturer = other.DriverManufacturer
+        Me.DriverDeviceType = other.DriverDeviceType
         Me.DriverModel = other.DriverModel
         Me.DriverRevision = other.DriverRevision
         ' The address is cloned, so the copy's address can change without touching the source.
