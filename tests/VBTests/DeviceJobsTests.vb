@@ -153,6 +153,7 @@ Public Class DeviceJobsTests
             Dim read As String = Nothing
             Assert.Empty(Answering(Sub() read = CM("ReadConfiguration", Nothing, m.MasterIP, dir, dir & "\GL\TelvilorFiles\", bar)))
             Assert.Equal(dir & "\Temp\room.kpr", read)
+            Assert.Equal(unit.projectFile, IO.File.ReadAllBytes(read))
             Assert.Equal("cfg", IO.File.ReadAllText(Path.Combine(dir, "Temp", "room.cfg")))
         Finally
             unit.Stop()

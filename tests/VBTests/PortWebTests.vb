@@ -124,7 +124,10 @@ Public Class PortWebTests
             Dim page As String = File.ReadAllText(Path.Combine(dir, "GL", "WebAccess", "master.htm"))
             Assert.Contains("Board Room", page)
             Assert.Contains("Digital Out", page)
-            Assert.Contains("FirstDayOfWeek=Sunday", File.ReadAllText(Path.Combine(dir, "GL", "TelvilorFiles", "TelvilorConf.ini")))
+            Dim ini As String = File.ReadAllText(Path.Combine(dir, "GL", "TelvilorFiles", "TelvilorConf.ini"))
+            Assert.Contains("FirstDayOfWeek=Sunday", ini)
+            ' The keypad has no ADIO ports, so its own port section lists none of the master's.
+            Assert.DoesNotContain("ADIO", ini.Substring(ini.IndexOf("[Device_Ports:2]")))
             Assert.Contains(files, Function(f) f.EndsWith("master.htm"))
             timer.Dispose()
         Finally
