@@ -55,12 +55,12 @@ Partial Public Class ActionEditor
                 Dim newFrontPanelView As FrontPanelDeviceView = DirectCast(aControl, FrontPanelDeviceView)
                 ' Only front panels the user has made active receive a PanelAction.
                 If newFrontPanelView.IsActive Then
-                    Dim bIsAllOff As Boolean = False
-                    ' Index 0 is the all-off choice. It shows no icon, and the action is added
-                    ' with bIsAllOff set.
+                    Dim bIsNoChange As Boolean = False
+                    ' Index 0 is the No Change choice. It shows no icon, and the stored action is
+                    ' removed.
                     If CBPanelLockState.SelectedIndex = 0 Then
                         newFrontPanelView.BottomLeftIcon = Nothing
-                        bIsAllOff = True
+                        bIsNoChange = True
                     Else
                         ' The images are indexed by combo position, so ImageListPanel must stay in
                         ' the same order as the lock combo items.
@@ -72,11 +72,10 @@ Partial Public Class ActionEditor
                     newPanelAction.DeviceID = newControlModule.ID
 
                     ' PanelLock is true unless SelectedIndex is 1. Index 1 gives 0, so unlocked;
-                    ' index 2 gives 1, so locked. Index 0 also yields true but is sent with
-                    ' bIsAllOff set.
+                    ' index 2 gives 1, so locked. Index 0 also yields true but only removes
+                    ' the stored action.
                     newPanelAction.PanelLock = ((CBPanelLockState.SelectedIndex - 1) <> 0)
-                    'If actions is all off we need to send command to all device
-                    _keypadAction.AddPanelAction(newPanelAction, bIsAllOff)
+                    _keypadAction.AddPanelAction(newPanelAction, bIsNoChange)
                 End If
             End If
         Next
@@ -96,20 +95,20 @@ Partial Public Class ActionEditor
                         Dim newGuiLed As GuiLed = DirectCast(curCtrl, GuiLed)
                         Dim curLedControl As LedControl = DirectCast(newGuiLed.Tag, LedControl)
                         If newGuiLed.IsActive Then
-                            Dim bIsAllOff As Boolean = False
+                            Dim bIsNoChange As Boolean = False
                             If cmbLedsState.SelectedIndex = 0 Then
-                                bIsAllOff = True
+                                bIsNoChange = True
                             End If
                             ' SelectedIndex 0 and SelectedIndex 3 (3 - 1 = 2) clear the icon.
                             ' SelectedIndex 3 adds no LedAction; SelectedIndex 0 (No Change)
                             ' removes the stored one, once per ParentID.
                             If cmbLedsState.SelectedIndex = 0 Or cmbLedsState.SelectedIndex - 1 = 2 Then
                                 curLedControl.GuiControl.BottomLeftIcon = Nothing
-                                If bIsAllOff AndAlso curLedControl.Index = 1 Then
+                                If bIsNoChange AndAlso curLedControl.Index = 1 Then
                                     Dim ledAct As New LedAction()
                                     ledAct.DeviceId = newControlModule.ID
                                     ledAct.GroupKnobId = curLedControl.ParentID
-                                    _keypadAction.AddLedAction(ledAct, bIsAllOff)
+                                    _keypadAction.AddLedAction(ledAct, bIsNoChange)
                                 End If
                             Else
                                 ' Only the LED with Index 1 in each knob group carries the icon
@@ -120,12 +119,12 @@ Partial Public Class ActionEditor
                                     curLedControl.GuiControl.IsHighlighted = False
                                     Dim ledAct As New LedAction()
                                     ' The combo list is offset by one from LedsCommand because
-                                    ' item 0 is the all-off entry. For example, SelectedIndex 2 is
+                                    ' item 0 is the No Change entry. For example, SelectedIndex 2 is
                                     ' cast to LedsCommand value 1.
                                     ledAct.cw = CType(cmbLedsState.SelectedIndex - 1, ActionParts.LedsCommand)
                                     ledAct.DeviceId = newControlModule.ID
                                     ledAct.GroupKnobId = curLedControl.ParentID
-                                    _keypadAction.AddLedAction(ledAct, bIsAllOff)
+                                    _keypadAction.AddLedAction(ledAct, bIsNoChange)
                                 Else
                                     curLedControl.GuiControl.IsHighlighted = False
                                 End If
