@@ -13,15 +13,7 @@ Public Class Audio
         Dim tempSetter As String
         Dim i As Integer = 0
 
-        Dim previousSettings As New AudioDetails
-        previousSettings.Mix = CurrentAudioSettings.Mix
-        previousSettings.LoudNess = CurrentAudioSettings.LoudNess
-        previousSettings.AudioLvl = CurrentAudioSettings.AudioLvl
-        previousSettings.Balance = CurrentAudioSettings.Balance
-        previousSettings.Bass = CurrentAudioSettings.Bass
-        previousSettings.Mid = CurrentAudioSettings.Mid
-        previousSettings.Treble = CurrentAudioSettings.Treble
-        previousSettings.Mute = CurrentAudioSettings.Mute
+        Dim previousSettings As AudioDetails = CurrentAudioSettings.CopyMe()
 
         ' The replies array is sized to match the command list, one entry per command slot.
         settersDetails = GetAudioCommandListForSet()

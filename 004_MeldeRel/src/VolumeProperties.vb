@@ -34,7 +34,7 @@ Public Class AudioDetails
     ''' <summary>
     ''' Copies each field into a new instance; any field added to the class must be added here too.
     ''' </summary>
-    Private Function CopyMe() As AudioDetails
+    Friend Function CopyMe() As AudioDetails
         Dim tNewAudio As New AudioDetails
         tNewAudio.AudioLvl = AudioLvl
         tNewAudio.Mix = Mix
