@@ -218,6 +218,9 @@ Public Class FrmMainMenuTests
         Try
             Answering(Sub() Click(form, "SiteManagerToolStripMenuItem"),
                       Sub(d)
+                          ' Load's tree refresh lets queued messages through, so this answer can run before Load's
+                          ' discovery: Refresh discovers again and returns when it is done.
+                          CType(Ctl(d, "btnRefresh"), Button).PerformClick()
                           Dim tree As TreeView = CType(Ctl(d, "SiteTreeView"), TreeView)
                           tree.SelectedNode = tree.Nodes(0).Nodes(0)
                           Assert.Equal("Room-1 [127.0.0.1]", tree.SelectedNode.Text)
