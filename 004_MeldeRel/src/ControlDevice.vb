@@ -653,9 +653,6 @@ Public Class ControlDevice
         _hasActionLimit = xml.HasActionLimit
         _hasScheduling = xml.HasScheduling 'ver 1.4.22.0
         _noBlink = xml.NoBlink
-        ' The stream is already closed once deserialization ends; these calls have no further effect.
-        fsStream.Close()
-        fsStream.Dispose()
     End Sub
     ''' <summary>
     ''' The whole document is serialized into memory before the file is touched, so a serialization
