@@ -32,9 +32,9 @@ Partial Public Class MainForm
         ' "C:\p\demo.kpr" gives "demo." and the config becomes "demo.cfg".
         Dim projectNameTmp = Path.GetFileNameWithoutExtension(projectName) & "."
         Dim zipTempPath, zipPath As String
-        ' The project path without its extension is used as a scratch folder. It is filled, zipped
-        ' into the ".kpr" beside it, then deleted.
-        Dim projectFolder As String = projectName.Substring(0, projectName.LastIndexOf("."))
+        ' A new folder in the temp directory is used as a scratch folder. It is filled, zipped
+        ' into the ".kpr", then deleted.
+        Dim projectFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         zipPath = projectName.Substring(0, projectName.LastIndexOf(".")) & ".kpr"
         zipTempPath = projectFolder
         Directory.CreateDirectory(projectFolder)

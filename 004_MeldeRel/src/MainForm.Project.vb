@@ -719,9 +719,9 @@ Partial Public Class MainForm
             project_name = Path.GetFileNameWithoutExtension(sd.FileName)
 
             Me.Text = "Telvilor K-Config" & " - " + project_name
-            ' The project is staged in a folder next to the target, named after it without the
-            ' extension, then zipped and deleted. For "C:\p\Room.kpr" that is "C:\p\Room".
-            newFolder = filePath.Substring(0, filePath.LastIndexOf("."))
+            ' The project is staged in a new folder in the temp directory, then zipped and
+            ' deleted, so no folder of the user's is zipped or deleted.
+            newFolder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
             ' The archive always gets the .kpr extension, whatever extension was typed.
             filePath_Save = filePath.Substring(0, filePath.LastIndexOf(".")) & ".kpr"
             GLDir = newFolder

@@ -40,8 +40,8 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Saves the project as MainForm does: the configuration and the commands tree in a folder
-    ''' named after the project, zipped into the .kpr beside it.
+    ''' Saves the project as MainForm does: the configuration and the commands tree in a new temp
+    ''' folder, zipped into the chosen .kpr.
     ''' </summary>
     Private Sub SaveProjectFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveProjectFileToolStripMenuItem.Click
         If ActiveMasterController Is Nothing Then Return
@@ -51,15 +51,16 @@ Partial Public Class frmMain
         sfd.FileName = If(String.IsNullOrEmpty(currentProjectFile), "TelvilorProject1.kpr", Path.GetFileName(currentProjectFile))
         If sfd.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return
         Dim folder As String = sfd.FileName.Substring(0, sfd.FileName.LastIndexOf("."))
-        Directory.CreateDirectory(folder)
-        SaveConfiguration(folder & "\" & Path.GetFileName(folder) & ".cfg")
+        Dim scratch As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(scratch)
+        SaveConfiguration(scratch & "\" & Path.GetFileName(folder) & ".cfg")
         Try
-            File.Copy(mainDirectory & "\driversTree.xml", folder & "\driversTree.xml")
+            File.Copy(mainDirectory & "\driversTree.xml", scratch & "\driversTree.xml")
         Catch ex As Exception
         End Try
-        SimpleUnzip.ZipDirectory(folder, folder & ".kpr")
+        SimpleUnzip.ZipDirectory(scratch, folder & ".kpr")
         Try
-            Directory.Delete(folder, True)
+            Directory.Delete(scratch, True)
         Catch ex As Exception
         End Try
         currentProjectFile = folder & ".kpr"

@@ -107,10 +107,14 @@ Public Class ProjectFileTests
         OpenExampleProject()
         Dim kpr As String = Path.Combine(dir, "Room.kpr")
         SetField("currentProjectFile", kpr)
+        ' A folder of the user's with the project's name stays out of the project and in place.
+        Dim notes As String = Path.Combine(Directory.CreateDirectory(Path.Combine(dir, "Room")).FullName, "notes.txt")
+        File.WriteAllText(notes, "mine")
         Invoke("SaveProjectToolStripMenuItem1_Click", Nothing, Nothing)
         Using zip = Ionic.Zip.ZipFile.Read(kpr)
             Assert.Equal({"Example_Projector PJ-1_1.0.drv", "Room.cfg", "driversTree.xml"}, zip.EntryFileNames.OrderBy(Function(n) n, StringComparer.Ordinal))
         End Using
+        Assert.True(File.Exists(notes))
 
         Invoke("NewProjectToolStripMenuItem_Click", Nothing, Nothing)
         Assert.Null(Field("_activeMasterController"))
