@@ -656,7 +656,7 @@ Public Class CommSocket
                 newSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, False)
                 ' After an exchange, the endpoint the OS actually assigned is stored, so later
                 ' sockets bind to that same port instead of port 0.
-                If (Me.UdpLocalEndPoint Is Nothing And Me.IsBindingFailed) Or Me.UdpLocalEndPoint.Port = 0 Then
+                If (Me.UdpLocalEndPoint Is Nothing And Me.IsBindingFailed) Or (Me.UdpLocalEndPoint IsNot Nothing AndAlso Me.UdpLocalEndPoint.Port = 0) Then
                     Me.UdpLocalEndPoint = newSocket.LocalEndPoint
                 End If
             Else
@@ -767,7 +767,7 @@ Public Class CommSocket
                     disarray(pt) = System.Text.Encoding.ASCII.GetString(rBuff)
 
                     newSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, False)
-                    If (Me.UdpLocalEndPoint Is Nothing And Me.IsBindingFailed) Or Me.UdpLocalEndPoint.Port = 0 Then
+                    If (Me.UdpLocalEndPoint Is Nothing And Me.IsBindingFailed) Or (Me.UdpLocalEndPoint IsNot Nothing AndAlso Me.UdpLocalEndPoint.Port = 0) Then
                         Me.UdpLocalEndPoint = newSocket.LocalEndPoint
                     End If
                     If Not System.Text.Encoding.ASCII.GetString((rBuff)).Contains("OK") Then
@@ -899,7 +899,7 @@ Public Class CommSocket
                     disarray(pt) = System.Text.Encoding.ASCII.GetString((rBuff))
 
                     newSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, False)
-                    If (Me.UdpLocalEndPoint Is Nothing And Me.IsBindingFailed) Or Me.UdpLocalEndPoint.Port = 0 Then
+                    If (Me.UdpLocalEndPoint Is Nothing And Me.IsBindingFailed) Or (Me.UdpLocalEndPoint IsNot Nothing AndAlso Me.UdpLocalEndPoint.Port = 0) Then
                         Me.UdpLocalEndPoint = newSocket.LocalEndPoint
                     End If
                 Else
@@ -1010,7 +1010,7 @@ Public Class CommSocket
                     ReDim Preserve disarray(pt)
                     disarray(pt) = System.Text.Encoding.ASCII.GetString(rBuff)
                     newSocket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.Broadcast, False)
-                    If (Me.UdpLocalEndPoint Is Nothing And Me.IsBindingFailed) Or Me.UdpLocalEndPoint.Port = 0 Then
+                    If (Me.UdpLocalEndPoint Is Nothing And Me.IsBindingFailed) Or (Me.UdpLocalEndPoint IsNot Nothing AndAlso Me.UdpLocalEndPoint.Port = 0) Then
                         Me.UdpLocalEndPoint = newSocket.LocalEndPoint
                     End If
                     If Not System.Text.Encoding.ASCII.GetString((rBuff)).Contains("OK") Then

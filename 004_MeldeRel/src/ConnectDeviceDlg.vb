@@ -41,7 +41,10 @@ Public Class ConnectDeviceDlg
             End If
 
             selectedIPAddress = ip
-            selectedEthPort = Integer.Parse(portTxt.Text)
+            If Not Integer.TryParse(portTxt.Text, selectedEthPort) Then
+                MsgBox("Invalid port", MsgBoxStyle.Critical)
+                Exit Sub
+            End If
             LastConnection._IPAddress = ip
             LastConnection._EthPort = selectedEthPort
 

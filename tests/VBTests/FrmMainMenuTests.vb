@@ -150,7 +150,22 @@ Public Class FrmMainMenuTests
         Dim form As frmMain = DefaultFrmMain()
         Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Try
-            Answering(Sub() Click(form, "ConnectToolStripMenuItem1"), Sub(d) Press(d, "Cancel"))
+            ' At the program's start no local UDP endpoint is set; an exchange must still succeed.
+            CommSocket.GetInstance().UdpLocalEndPoint = Nothing
+            Assert.True(CommSocket.GetInstance().CommPingDevice(New ConnectionDetails(GeneralComm.CommunicationMethods.Ethernet_UDP, "127.0.0.1", 6151, 0)))
+            ' A blank port is refused with a message; the dialog stays open for Cancel.
+            Answering(Sub() Click(form, "ConnectToolStripMenuItem1"),
+                      Sub(d)
+                          CType(Ctl(d, "rbnEthernet"), RadioButton).Checked = True
+                          CType(Ctl(d, "iptxtAddress"), ipTextbox.ipTextBox).IPaddress = "127.0.0.1"
+                          CType(Ctl(d, "portTxt"), TextBox).Text = ""
+                          Press(d, "OK")
+                          Press(d, "Cancel")
+                      End Sub,
+                      Sub(d)
+                          Assert.Equal("Invalid port", CStr(d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)))
+                          Press(d, "OK")
+                      End Sub)
             Assert.False(form.IsDeviceConnected())
             Answering(Sub() Click(form, "ConnectToolStripMenuItem1"), ConnectOn(6151))
             Assert.True(form.IsDeviceConnected())
