@@ -378,8 +378,8 @@ Public Class DeviceSettings
 
 
         ' The validation exits in this block and the password checks run before anything is sent
-        ' to the device. By that point the form values are already in _currentDeviceDetail and
-        ' knetSetFileChanged has already been raised.
+        ' to the device. By that point knetSetFileChanged has already been raised; each exit puts
+        ' the snapshot back, so the next save still sees every edit as a change.
         If Not oldDetailOnJustRetrieve.name.Equals(_currentDeviceDetail.name) Then
 
             j = j + 1
@@ -389,6 +389,7 @@ Public Class DeviceSettings
 
             If _currentDeviceDetail.name.Contains(" ") Then
                 MessageDialog.ShowDialog(Me, "Invalid name value,space character is not a valid value,please try again.", False)
+                _currentDeviceDetail = oldDetailOnJustRetrieve
                 Exit Sub
             End If
 
@@ -464,6 +465,7 @@ Public Class DeviceSettings
                 command(j) = deviceAdminPassCommand
             Else
                 MessageDialog.ShowDialog(Me, "Invalid admin password value,@ or # character is not a valid value, please try again.", False)
+                _currentDeviceDetail = oldDetailOnJustRetrieve
                 Exit Sub
             End If
         End If
@@ -476,6 +478,7 @@ Public Class DeviceSettings
                 command(j) = deviceUserPassCommand
             Else
                 MessageDialog.ShowDialog(Me, "Invalid user password value,@ or # character is not a valid value,please try again.", False)
+                _currentDeviceDetail = oldDetailOnJustRetrieve
                 Exit Sub
             End If
         End If

@@ -252,7 +252,15 @@ Public Class DeviceJobsTests
                 Assert.Equal("Room-1", panel.CurrentDeviceDetail.name)
                 Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
                 CType(GetType(DeviceSettings).GetProperty("txtName", flags).GetValue(panel), KMain.KControls.KEdit).EditText = "Hall"
-                Dim texts = Answering(Sub() GetType(DeviceSettings).GetMethod("BtnSetDeviceDetails_Click", flags).Invoke(panel, {Nothing, EventArgs.Empty}))
+                Dim save As Action = Sub() GetType(DeviceSettings).GetMethod("BtnSetDeviceDetails_Click", flags).Invoke(panel, {Nothing, EventArgs.Empty})
+                ' A refused password sends nothing; once it is put right, the name edited before is still sent.
+                Dim pass = CType(GetType(DeviceSettings).GetProperty("txtAdminPass", flags).GetValue(panel), KMain.KControls.KEdit)
+                Dim shown As String = pass.EditText
+                pass.EditText = "a#b"
+                Assert.Equal({"Invalid admin password value,@ or # character is not a valid value, please try again."}, Answering(save))
+                Assert.Equal("Room-1", unit.state("NAME"))
+                pass.EditText = shown
+                Dim texts = Answering(save)
                 Assert.Equal({"Settings changed successfully."}, texts)
                 Assert.Equal("Hall", unit.state("NAME"))
             End Using
