@@ -6,7 +6,7 @@ Public Class KMacro
     Private connection As KComm.Connections.Connection
     Private masterController As MasterController
     Private ProgressBar1 As ProgressBar
-    Private WriteMacroScriptErrorMessage As String
+    Public WriteMacroScriptErrorMessage As String
     Private WriteMacroScriptValidationFlag As Boolean
 
     Public Sub New(ByVal connectn As KComm.Connections.Connection,

@@ -466,6 +466,7 @@ Partial Public Class MainForm
                 Dim macroSender As New KMacro(currentConnection, DriverManager.Drivers.getInstance, _activeMasterController, progressBar1, retValMsg, retVal)
                 retVal = macroSender.SendCommands()
                 retVal = macroSender.SendSpecialMacros() And retVal
+                retValMsg = macroSender.WriteMacroScriptErrorMessage
 
                 If Not retVal Then
                     ErrorDialog.ShowDialog(Me, "Write configuration process failed." + vbCr + vbCr + "Error details :" + vbCr + retValMsg, True)

@@ -235,6 +235,14 @@ Public Class DeviceJobsTests
             Dim sender As New KMacro(conn, Drivers.GetInstance, Master("RC-63"), bar, "", True)
             Assert.True(sender.SendSpecialMacros())
             Assert.Equal("5", unit.state("MACRO-CFG 255,4"))
+            ' A command too long for the unit fails with the text MainForm shows as the error details.
+            Dim m = Master("RC-63")
+            Dim trigger As New ButtonTrigger(1, "1", 1, "RC-63", ButtonTriggerType.Toggle)
+            trigger.AddAction(New PortAction With {.DriversCommandName = "Long", .DriversCommandBytes = New Byte(600) {}})
+            m.Triggers.Triggers.Add(trigger)
+            Dim refused As New KMacro(conn, Drivers.GetInstance, m, bar, "", True)
+            Assert.False(refused.SendCommands())
+            Assert.StartsWith("Commands Error", refused.WriteMacroScriptErrorMessage)
         Finally
             unit.Stop()
         End Try
