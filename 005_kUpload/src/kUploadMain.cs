@@ -554,13 +554,13 @@ namespace kUpload
                 {
                     currentConnection.SendCommand("NET_PORT", new string[] { "TCP", ed_tcp_local.EditText }, false);
                 }
+                if (ed_kid.TextWasChanged)
+                {
+                    currentConnection.SendCommand("MACH_NUM", new string[] { ed_kid.EditText }, false);
+                    // A fresh UNIT_NAME reply rewrites ed_kid with the id the device now reports.
+                    currentConnection.SendCommand("UNIT_NAME", true); //request unit_name to update ed_kid.
+                }    
             }
-            if (ed_kid.TextWasChanged)
-            {
-                currentConnection.SendCommand("MACH_NUM", new string[] { ed_kid.EditText }, false);
-                // A fresh UNIT_NAME reply rewrites ed_kid with the id the device now reports.
-                currentConnection.SendCommand("UNIT_NAME", true); //request unit_name to update ed_kid.
-            }    
         }
 
         /// <summary>

@@ -180,10 +180,14 @@ namespace CSharpTests
             udp.EditText = "70000";
             udp.TextWasChanged = true;
             name.EditText = "Other";
+            KEdit kid = Field<KEdit>(form, "ed_kid");
+            kid.EditText = "150";
+            kid.TextWasChanged = true;
             Assert.Contains("Invald UDP local port", string.Join("", AnswerDialogs(() => Call(form, "btn_save_Click", null, EventArgs.Empty))));
             Thread.Sleep(300);
             Assert.Equal("Hall-2", unit.state["NAME"]);
             Assert.Equal("50000", unit.state["ETHP UDP"]);
+            Assert.Equal("1", unit.state["MACH-NUM"]);
 
             // An upload closes the link; the next command reports it and the window is no longer connected.
             Field<ToolStripMenuItem>(form, "connectToolStripMenuItem").Text = "Disconnect";
