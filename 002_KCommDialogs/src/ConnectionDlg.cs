@@ -251,9 +251,15 @@ namespace KCommDialogs
                 else
                 {
                     serialParams.Port = cmbxSerialPort.Text;
-                    // int.Parse throws FormatException when the baud box is empty; this happens
-                    // outside the try block.
-                    serialParams.baud = int.Parse(cmbxSerialBaudRate.Text);
+                    // An empty baud box, as after setBaudRatesList, gives the default 115200.
+                    try
+                    {
+                        serialParams.baud = int.Parse(cmbxSerialBaudRate.Text);
+                    }
+                    catch
+                    {
+                        serialParams.baud = 115200;
+                    }
                     serialParams.connection_type = KComm.Parameters.CONNECTION_TYPE.Serial;
                 }
 
@@ -352,7 +358,7 @@ namespace KCommDialogs
                 case KComm.Protocols.ProtocolName.ProtocolRFC:
                     KComm.Protocols.ProtocolRFC pRFC = new KComm.Protocols.ProtocolRFC();
                     connect.protocol = pRFC;
-                    ((KComm.Connections.ConnectionUDP)connect).LocalPort = 11000;
+                    if (connect is KComm.Connections.ConnectionUDP) ((KComm.Connections.ConnectionUDP)connect).LocalPort = 11000;
                     break;
                 case KComm.Protocols.ProtocolName.ProtocolDC9600:
                     {
@@ -362,11 +368,11 @@ namespace KCommDialogs
                         if (this.rbnSerial.Checked)
                         {
                             ((KComm.Connections.ConnectionSerial)connect).DataEndByte = 0x3E;
-                            // DC9600 forces 115200 over serial unless the user may choose the
-                            // baud; DC115200 below always forces 9600. These values are set on the
-                            // params before addConnectionParams, so they take effect on this
+                            // DC9600 forces 9600 over serial unless the user may choose the
+                            // baud; DC115200 below always forces 115200. These values are set on
+                            // the params before addConnectionParams, so they take effect on this
                             // connection.
-                            if (!serialShowBaudRateSelection) ((KComm.Parameters.ConnectionParamSerial)connectionParams).baud = 115200;
+                            if (!serialShowBaudRateSelection) ((KComm.Parameters.ConnectionParamSerial)connectionParams).baud = 9600;
                         }
                         break;
                     }
@@ -379,7 +385,7 @@ namespace KCommDialogs
                         if (this.rbnSerial.Checked)
                         {
                             ((KComm.Connections.ConnectionSerial)connect).DataEndByte = 0x3E;
-                            ((KComm.Parameters.ConnectionParamSerial)connectionParams).baud = 9600;
+                            ((KComm.Parameters.ConnectionParamSerial)connectionParams).baud = 115200;
                         }
                         break;
                     }

@@ -116,6 +116,21 @@ namespace CSharpTests
             other.SetExpectModelName("VS-88");
             Assert.Contains("This program can't control the SV-551 device", AnswerDialogs(() => Connect(other)));
             Assert.Equal(DialogResult.None, other.DialogResult);
+
+            // RFC over TCP connects without a UDP local port.
+            ConnectionDlg rfc = Dialog(true, tcpPort);
+            rfc.ProtocolName = ProtocolName.ProtocolRFC;
+            AnswerDialogs(() => Connect(rfc));
+            Assert.Equal(DialogResult.OK, rfc.DialogResult);
+            rfc.connect.Disconnect();
+
+            // A new baud list empties the baud box; DC9600 still goes out at 9600 on a port that is not there.
+            var serial = new ConnectionDlg { ProtocolName = ProtocolName.ProtocolDC9600 };
+            serial.enableConnectionType(false, true, false);
+            serial.setBaudRatesList(new[] { "9600", "115200" });
+            serial.cmbxSerialPort.Text = "ttyNONE";
+            AnswerDialogs(() => Connect(serial));
+            Assert.Equal(9600, ((ConnectionParamSerial)serial.connect.getConnectionParams()).baud);
         }
 
         [Fact]
