@@ -95,13 +95,13 @@ namespace kPacketRead
                 {
                     zip.Password = "123";
                     zip.ExtractAll(workDirectory + "kpt_temp", ExtractExistingFileAction.OverwriteSilently);
-                    // Any failure in extraction or parsing is only printed, so the reader can end
-                    // up with files still null and printDataOnConsole would then throw.
+                    // Any failure in extraction or parsing is printed and passed on to the caller.
                     parseInfoXml();
                 }
                 catch (Exception exception)
                 {
                     Console.WriteLine("Error :" + exception.Message);
+                    throw;
                 }
             }
         }
@@ -168,8 +168,8 @@ namespace kPacketRead
             {
                 
               
-                // Name is checked on every node, so end tags also hit these cases; GetAttribute
-                // gives null there.
+                // End tags carry no attributes, so they are skipped.
+                if (textReader.NodeType == XmlNodeType.EndElement) continue;
                 switch (textReader.Name)
                 {
                     case "Model":

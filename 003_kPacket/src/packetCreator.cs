@@ -300,6 +300,8 @@ namespace kPacket
                 reader.XmlResolver = null;
                 while (reader.Read())
                 {
+                    // End tags carry no attributes, so they are skipped.
+                    if (reader.NodeType == XmlNodeType.EndElement) continue;
                     switch (reader.Name)
                     {
                         case "Model":

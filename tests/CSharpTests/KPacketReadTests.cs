@@ -18,9 +18,9 @@ public class KPacketReadTests
         using (var zip = new ZipFile())
         {
             zip.Password = "123";
-            zip.AddEntry("info.xml", "<Packet><Model name=\"SV-551\"/><Model name=\"RC-63\"/><Version name=\"1.2\"/>" +
+            zip.AddEntry("info.xml", "<Packet><Model name=\"SV-551\"/><Model name=\"RC-63\"/><Version name=\"1.2\"></Version>" +
                 "<File name=\"a.kfw\" type=\"FIRMWARE\" crc=\"ABCD\" size=\"4\"><FileParam EraseStartBlock=\"1\" EraseNumberOfBlocks=\"2\" EraseMemoryDeviceNumber=\"0\"/></File>" +
-                "<File name=\"b.xml\" type=\"XML\" crc=\"1234\" size=\"7\"/><PacketSize name=\"256\"/><FSFormat name=\"yes\"/></Packet>");
+                "<File name=\"b.xml\" type=\"XML\" crc=\"1234\" size=\"7\"/><PacketSize name=\"256\"></PacketSize><FSFormat name=\"yes\"/></Packet>");
             zip.AddEntry("a.kfw", Encoding.ASCII.GetBytes("abcd"));
             zip.Save(kpt);
         }
@@ -38,6 +38,15 @@ public class KPacketReadTests
         Assert.True(File.Exists(dir + "kpt_temp/a.kfw"));
         r.deleteFiles();
         Assert.False(Directory.Exists(dir + "kpt_temp"));
+
+        // A package without info.xml is refused, not read as an empty one.
+        using (var zip = new ZipFile())
+        {
+            zip.Password = "123";
+            zip.AddEntry("a.kfw", Encoding.ASCII.GetBytes("abcd"));
+            zip.Save(kpt);
+        }
+        Assert.ThrowsAny<System.Exception>(() => new kPacketReader(kpt, dir));
     }
 
     [Fact]

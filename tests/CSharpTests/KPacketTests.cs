@@ -27,7 +27,7 @@ public class KPacketTests
 
     static string Script(string dir, params string[] files)
     {
-        File.WriteAllText(dir + "s.xml", "<Telvilor><Model name='VS-1'/><Model name='VS-2'/><Version name='2.5'/><OutputDir name='" + dir + "'/><OutputFile name='p.kpt'/><FileList>" +
+        File.WriteAllText(dir + "s.xml", "<Telvilor><Model name='VS-1'/><Model name='VS-2'/><Version name='2.5'></Version><OutputDir name='" + dir + "'/><OutputFile name='p.kpt'/><FileList>" +
             string.Concat(files.Select(f => "<File name='" + dir + f + "'/>")) + "</FileList></Telvilor>");
         return dir + "s.xml";
     }
