@@ -104,6 +104,10 @@ public class TelvilorTests
         Assert.Equal("v=1", conf.Sections[0].KeyPairs["key"]);
         Assert.True(conf.Sections[0].KeyPairs.ContainsKey("flag"));
         Assert.Equal("7", conf.MasterSettings.ID);
+
+        var unterminated = new INIConfiguration();
+        unterminated.Load("[Master_Settings:7]\r\nPort=12");
+        Assert.Equal("12", unterminated.Sections[0].KeyPairs["Port"]);
     }
 
     [Fact]

@@ -68,10 +68,8 @@ namespace Telvilor.Internal.Configuration
                 endPosition = iniFileText.IndexOf("\r\n", startFrom);
                 if (endPosition < 0)
                 {
-                    // With no "\r\n" left, the row ends one character before the end of the text,
-                    // so the last character of an unterminated last row is not read. LoadFromFile
-                    // sidesteps this because it ends every row with "\r\n".
-                    endPosition = iniFileText.Length - 1;
+                    // With no "\r\n" left, the row runs to the end of the text.
+                    endPosition = iniFileText.Length;
                 }
                 // Once the last "\r\n" has been consumed, startFrom runs past endPosition, and
                 // this is what stops the loop.
