@@ -132,7 +132,7 @@ Public Module Globals
 
 
     Public Function BytesVectorToDecimal(ByVal bytesVector() As Byte) As String
-        Dim result As String = Nothing
+        Dim result As String = ""
         Dim sResult As String
         If (bytesVector Is Nothing) Then Return Nothing
 
