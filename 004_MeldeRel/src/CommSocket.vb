@@ -576,11 +576,11 @@ Public Class CommSocket
     Public Sub InitUDP(ByVal IPStr As String, ByVal DevicePort As Integer)
         ' Set IP and UDP port through inputs from user.
         Try
+            udpClientSocket = New UdpClient()
             ' Parsing first rejects text that is not an address. The catch then retries with
             ' Connect(host, port), which accepts a host name.
             connection._IPAddress = System.Net.IPAddress.Parse(IPStr).ToString
             connection._UDPPort = DevicePort
-            udpClientSocket = New UdpClient()
             udpClientSocket.Connect(New IPEndPoint(System.Net.IPAddress.Parse(connection._IPAddress), connection._UDPPort))
         Catch ex As Exception
             If ex.Message.Contains("invalid IP address") Then
