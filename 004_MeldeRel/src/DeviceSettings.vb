@@ -430,12 +430,15 @@ Public Class DeviceSettings
                 If Not scriptResponse.Contains("ERR") Then
                     scriptResponse = CurrentConnection.SendFileWaitResponse(buffer)
 
-                Else
+                End If
+                If Not scriptResponse.Contains("OK") Then
                     If isPinCodeSet Then
                         MessageDialog.ShowDialog(Me, "Saving PIN Code failed", False)
                     Else
                         MessageDialog.ShowDialog(Me, "Saving description failed", False)
                     End If
+                    isPinCodeSet = False
+                    isDescriptionSet = False
 
                 End If
 
@@ -446,6 +449,8 @@ Public Class DeviceSettings
                     lockKeyResponse = CurrentConnection.SendWaitResponse("#LOCK-KEY " & _currentDeviceDetail.unlockKeypadpinCode & Chr(13), "OK", 60)
                     If lockKeyResponse.Contains("ERR") Then
                         MessageDialog.ShowDialog(Me, "Saving PIN Code failed", False)
+                        isPinCodeSet = False
+                        isDescriptionSet = False
                     End If
                 End If
 
@@ -520,7 +525,7 @@ Public Class DeviceSettings
                 command(j) = deviceNetMask
 
             End If
-            If Not _currentDeviceDetail.dnsMaster.Contains("Unsupported") AndAlso Not oldDetailOnJustRetrieve.dnsMaster.Equals(_currentDeviceDetail.dnsMaster) Then
+            If Not oldDetailOnJustRetrieve.dnsMaster.Contains("Unsupported") AndAlso Not oldDetailOnJustRetrieve.dnsMaster.Equals(_currentDeviceDetail.dnsMaster) Then
 
                 j = j + 1
                 isDnsMasterSet = True
@@ -528,7 +533,7 @@ Public Class DeviceSettings
 
             End If
 
-            If Not _currentDeviceDetail.dnsMaster.Contains("Unsupported") AndAlso Not oldDetailOnJustRetrieve.dnsSecondary.Equals(_currentDeviceDetail.dnsSecondary) Then
+            If Not oldDetailOnJustRetrieve.dnsMaster.Contains("Unsupported") AndAlso Not oldDetailOnJustRetrieve.dnsSecondary.Equals(_currentDeviceDetail.dnsSecondary) Then
 
                 j = j + 1
                 isDnsSecondarySet = True
@@ -583,7 +588,7 @@ Public Class DeviceSettings
             End If
         End If
         ' With only description or PIN changed, no numbered command exists. This message is shown
-        ' and the send loop runs zero times.
+        ' when they were saved, and the send loop runs zero times.
         If command(0) = Nothing And (isDescriptionSet Or isPinCodeSet) Then
 
             MessageDialog.ShowDialog(Me, "Settings changed successfully.", False)

@@ -271,6 +271,21 @@ Public Class DeviceJobsTests
                 Dim texts = Answering(save)
                 Assert.Equal({"Settings changed successfully."}, texts)
                 Assert.Equal("Hall", unit.state("NAME"))
+                ' Over UDP, where an ERR reply stops the save: a unit without DNS gets no DNS command.
+                unit.state.Remove("NET-DNS 1")
+                unit.state.Remove("NET-DNS 2")
+                Dim udp As New ConnectionUDP()
+                udp.addConnectionParams(New ConnectionParamsUDP With {.ipAddress = IPAddress.Loopback, .port = 6160, .connection_type = CONNECTION_TYPE.UDP})
+                udp.Connect()
+                panel.PopulateGeneralSettings(m, m, udp)
+                CType(GetType(DeviceSettings).GetProperty("txtName", flags).GetValue(panel), KMain.KControls.KEdit).EditText = "Lobby"
+                Assert.Equal({"Settings changed successfully."}, Answering(save))
+                Assert.Equal("Lobby", unit.state("NAME"))
+                ' A new PIN alone that the unit refuses to load is not reported as saved.
+                unit.state("SECUR") = "ON"
+                panel.PopulateGeneralSettings(m, m, udp)
+                CType(GetType(DeviceSettings).GetProperty("txtPINCode", flags).GetValue(panel), KMain.KControls.KEdit).EditText = "1234"
+                Assert.Equal({"Saving PIN Code failed"}, Answering(save))
             End Using
         Finally
             unit.Stop()
