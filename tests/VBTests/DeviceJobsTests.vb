@@ -259,7 +259,8 @@ Public Class DeviceJobsTests
                 panel.PopulateGeneralSettings(m, m, conn)
                 Assert.Equal("Room-1", panel.CurrentDeviceDetail.name)
                 Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
-                CType(GetType(DeviceSettings).GetProperty("txtName", flags).GetValue(panel), KMain.KControls.KEdit).EditText = "Hall"
+                Dim name = CType(GetType(DeviceSettings).GetProperty("txtName", flags).GetValue(panel), KMain.KControls.KEdit)
+                name.EditText = "Hall"
                 Dim save As Action = Sub() GetType(DeviceSettings).GetMethod("BtnSetDeviceDetails_Click", flags).Invoke(panel, {Nothing, EventArgs.Empty})
                 ' A refused password sends nothing; once it is put right, the name edited before is still sent.
                 Dim pass = CType(GetType(DeviceSettings).GetProperty("txtAdminPass", flags).GetValue(panel), KMain.KControls.KEdit)
@@ -278,7 +279,7 @@ Public Class DeviceJobsTests
                 udp.addConnectionParams(New ConnectionParamsUDP With {.ipAddress = IPAddress.Loopback, .port = 6160, .connection_type = CONNECTION_TYPE.UDP})
                 udp.Connect()
                 panel.PopulateGeneralSettings(m, m, udp)
-                CType(GetType(DeviceSettings).GetProperty("txtName", flags).GetValue(panel), KMain.KControls.KEdit).EditText = "Lobby"
+                name.EditText = "Lobby"
                 Assert.Equal({"Settings changed successfully."}, Answering(save))
                 Assert.Equal("Lobby", unit.state("NAME"))
                 ' A new PIN alone that the unit refuses to load is not reported as saved.
